@@ -4,6 +4,8 @@ Imports Microsoft.VisualBasic.Compatibility
 Friend Class HS_MeasWKP
 	Inherits System.Windows.Forms.Form
 	Public CanSeq As Boolean
+	Private LANG_NR As Integer
+	Private DIA_TITLE As String
 	Private f_IsInitializing As Boolean
 
 	''' <summary>
@@ -43,7 +45,7 @@ Again:
                 PROG_NO = Obj_Messung.Prg_Short
                 ' The last three characters of the short name must be ELE, WKP, QUA or ANY to
                 ' match Typ and to select a branch of the MeasType Select further down.
-                MeasType = Right(Obj_Messung.Prg_Short, 3)
+                MeasType = Microsoft.VisualBasic.Right(Obj_Messung.Prg_Short, 3)
                 Exit Select
         End Select
 

@@ -13,7 +13,9 @@ Module HS_OfficeFunctions
     End Structure
 
     Declare Function CloseHandle Lib "kernel32.dll" (ByVal hObject As Integer) As Integer
+    #If Not WIN32_STANDIN Then
     Declare Function GetTickCount Lib "kernel32" () As Integer
+    #End If
     Declare Function MsgWaitForMultipleObjects Lib "user32" (ByVal nCount As Integer, ByRef pHandles As Integer, ByVal fWaitAll As Integer, ByVal dwMilliseconds As Integer, ByVal dwWakeMask As Integer) As Integer
     Declare Sub mouse_event Lib "user32" (ByVal dwFlags As Integer, ByVal dx As Integer, ByVal dy As Integer, ByVal cButtons As Integer, ByVal dwExtraInfo As Integer)
     Declare Function ReleaseCapture Lib "user32" () As Integer
@@ -30,8 +32,10 @@ Module HS_OfficeFunctions
 
     Declare Auto Function GetProfileSection Lib "kernel32" Alias "GetProfileSectionA" (ByVal lpAppName As String, ByVal lpReturnedString As String, ByVal nSize As Integer) As Integer
     Declare Function GetProfileString Lib "kernel32" Alias "GetProfileStringA" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer) As Integer
+    #If Not WIN32_STANDIN Then
     Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     Declare Unicode Function GetPrivateProfileStringW Lib "kernel32" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+    #End If
 
     'PCDMIS STRING properties
     Public wPCDMIS As WinDef
@@ -48,11 +52,15 @@ Module HS_OfficeFunctions
     Declare Function SetWindowPos Lib "user32" (ByVal h As Integer, ByVal hb As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal f As Integer) As Short
     Declare Function WaitForSingleObject Lib "kernel32.dll" (ByVal hHandle As Integer, ByVal dwMilliseconds As Integer) As Integer
     Declare Function WaitForInputIdle Lib "user32" (ByVal hProcess As Integer, ByVal dwMilliseconds As Integer) As Integer
+    #If Not WIN32_STANDIN Then
     Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
+    #End If
     Declare Function WritePrivateProfileSection Lib "kernel32" Alias "WritePrivateProfileSectionA" (ByVal lpAppName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
     Declare Function WriteProfileSection Lib "kernel32" Alias "WriteProfileSectionA" (ByVal lpAppName As String, ByVal lpString As String) As Integer
     Declare Function WriteProfileString Lib "kernel32" Alias "WriteProfileStringA" (ByVal lpszSection As String, ByVal lpszKeyName As String, ByVal lpszString As String) As Integer
+    #If Not WIN32_STANDIN Then
     Declare Function WinExec Lib "kernel32" (ByVal lpCmdLine As String, ByVal nCmdShow As Integer) As Integer
+    #End If
     Public Resolution As ScreenResolution
     Public Structure ScreenResolution
         ' Screen resolution
@@ -330,6 +338,25 @@ Module HS_OfficeFunctions
         HS_SPLASH.Close()
         MainPage.ERRORS.Text = ""
     End Sub
+
+    ''' <summary>
+    ''' Starts PC-DMIS, or attaches to the one running, into APP_PCDMIS; False when it cannot be
+    ''' had. The first load also starts the HASP watch on its own thread.
+    ''' </summary>
+    Public Function LoadPCDMIS() As Boolean
+        Try
+            APP_PCDMIS = CreateObject("PCDLRN.Application")
+        Catch ex As Exception
+            Return False
+        End Try
+        If iWatch Is Nothing Then
+            iWatch = New Watch
+            Dim WatchThread As New System.Threading.Thread(AddressOf iWatch.WatchExec)
+            WatchThread.IsBackground = True
+            WatchThread.Start()
+        End If
+        Return True
+    End Function
 
     Public Function DetectPCDMIS() As Boolean
 

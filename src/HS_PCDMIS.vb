@@ -1144,7 +1144,9 @@ End_DBG_MESSAGes:
         MyLen = InStrRev(FileName, "\", -1, CompareMethod.Text)
         GetPath = Left(MyPath, MyLen)
     End Function
+    #If Not WIN32_STANDIN Then
     Public Declare Function GetComputerName Lib "kernel32" Alias "GetComputerNameA" (ByVal lpBuffer As String, ByRef nSize As Integer) As Integer
+    #End If
 
     ''' <summary>
     ''' 32 characters is MAX_COMPUTERNAME_LENGTH plus the terminator. On success the call sets Lbuf
@@ -1169,7 +1171,9 @@ End_DBG_MESSAGes:
         MyLen = InStr(1, FileName, "\", CompareMethod.Text)
         GetDrive = Right(MyPath, Len(MyPath) - MyLen)
     End Function
+    #If Not WIN32_STANDIN Then
     Public Declare Function GetGuiResources Lib "user32" (ByVal hProcess As Integer, ByVal uiFlags As Integer) As Integer
+    #End If
     Public SelProc As String = "PCDLRN"
 
     ''' <summary>
@@ -1260,17 +1264,19 @@ End_DBG_MESSAGes:
         End Try
     End Function
     ''' <summary>
-    ''' CodeBase is a file URI, so the folder comes back as file:\C:\Dir. Rejoining with "\" and
-    ''' removing the first six characters gives C:\Dir\ with a trailing backslash.
+    ''' The version of the PC-DMIS whose program file is given, read from the file's version
+    ''' information.
+    ''' </summary>
+    Public Function PCD_VersionIs(ByVal PcdExe As String) As String
+        PCD_VersionIs = FileVersionInfo.GetVersionInfo(PcdExe).FileVersion
+    End Function
+    ''' <summary>
+    ''' CodeBase is a file URI; its local path gives the program's folder, returned with a trailing
+    ''' separator: C:\Dir\ on Windows, /dir/ where the separator is "/".
     ''' </summary>
     Public Function GetAppPath() As String
-        Dim MyPath As New StringBuilder
-        Dim MyProgPath As String = IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
-        Dim MyDir() As String = Split(MyProgPath, "\")
-        For Each S As String In MyDir
-            MyPath.Append(S).Append("\")
-        Next
-        GetAppPath = MyPath.Remove(0, 6).ToString
+        Dim MyProgPath As String = IO.Path.GetDirectoryName(New Uri(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase).LocalPath)
+        GetAppPath = MyProgPath & IO.Path.DirectorySeparatorChar
     End Function
 
     ''' <summary>

@@ -120,7 +120,8 @@ Partial Friend Class MainPage
 		ActiveOS.OS = My.Computer.Info.OSFullName.ToString
 		ActiveOS.PtrSize = IntPtr.Size
 		ActiveOS.Dir = System.Environment.SystemDirectory
-		ActiveOS.Drv = System.IO.Path.GetPathRoot(ActiveOS.Dir)
+		' Off Windows the system folder is empty, which GetPathRoot refuses.
+		If ActiveOS.Dir <> "" Then ActiveOS.Drv = System.IO.Path.GetPathRoot(ActiveOS.Dir)
 
 		'---------------------------------------------------------------------------------------
 

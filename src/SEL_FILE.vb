@@ -79,6 +79,19 @@ CONTINUE_READ:
         End Get
     End Property
 
+    ''' <summary>
+    ''' The form itself stands for the file dialog; ShowOpen is Read under its dialog name.
+    ''' </summary>
+    Public ReadOnly Property CMM_DIALOG() As SEL_FILE
+        Get
+            Return Me
+        End Get
+    End Property
+
+    Public Function ShowOpen(ByVal Title As String, ByVal EXTENSION As String) As Short
+        Return Read(Title, EXTENSION)
+    End Function
+
     Private Sub FILE_LIST_DoubleClick(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles FILE_LIST.DoubleClick
         SELECTED_FILE = FILE_LIST.Path & "\" & FILE_LIST.Items(FILE_LIST.SelectedIndex)
         MainPage.ProgramNameText.Text = SELECTED_FILE

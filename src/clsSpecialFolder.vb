@@ -87,7 +87,9 @@ Public Class clsSpecialFolder
 	Public Const CSIDL_COMMON_DOCUMENTS = &H2E
 
     'Based on the ID SHGetSpecialFolderLocation returns the physical location
+	#If Not WIN32_STANDIN Then
 	Private Declare Function SHGetSpecialFolderPath Lib "SHELL32.DLL" Alias "SHGetSpecialFolderPathA" (ByVal hWndOwner As IntPtr, ByVal lpszPath As System.Text.StringBuilder, ByVal nFolder As Integer, ByVal fCreate As Boolean) As Integer
+	#End If
 
     ' the CSIDL is passed as a constant from the CSIDL enumaration
     Public Function GetSpecialFolderLocation(ByVal cID As Integer) As String
