@@ -142,6 +142,15 @@ Partial Friend Class MainPage
 			HS_PCDMIS.CUSTOMER.VERSION = "NONE"
 		End If
 
+		LoadAfterLicenceCheck()
+
+	End Sub
+
+	''' <summary>
+	''' The rest of the main form's Load, which runs once the licence check has answered.
+	''' </summary>
+	Public Sub LoadAfterLicenceCheck()
+
         HS_PCDMIS.PALLET_POS = HS_PCDMIS.ROOT_DIR & "CUSTOMER\" & "PALLETS.CFG"
         HS_PCDMIS.subkey = "DORLALIN"
         'registry

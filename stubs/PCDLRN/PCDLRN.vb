@@ -35,11 +35,23 @@ Namespace PCDLRN
         Public Const WindowClass As String = "WilcoxAssociatesIncPC-DMISWndClass"
         Public Const SettingsKey As String = "HKEY_CURRENT_USER\Software\PCDLRN"
 
-        ' The process that stands for the running PC-DMIS.
-        Sub Main()
+        ' The process that stands for the running PC-DMIS. With /regserver it registers the
+        ' installation with the installed programs instead, as PC-DMIS's setup does.
+        Sub Main(ByVal args As String())
+            If args.Length > 0 AndAlso args(0) = "/regserver" Then
+                Dim key As String = "HKEY_LOCAL_MACHINE\Software\Microsoft\Windows\CurrentVersion\Uninstall\PCDLRN"
+                Registry.SetValue(key, "DisplayName", "PC-DMIS " & FileVersionInfo.GetVersionInfo(InstallFolder() & "PCDLRN.exe").FileVersion & " (stand-in)")
+                Registry.SetValue(key, "DisplayIcon", """" & InstallFolder() & "PCDLRN.exe""")
+                Return
+            End If
             RegisterWindow(WindowClass, "PC-DMIS")
             Threading.Thread.Sleep(Threading.Timeout.Infinite)
         End Sub
+
+        ' The folder this assembly was installed in (not a shadow copy), with a closing separator.
+        Function InstallFolder() As String
+            Return IO.Path.GetDirectoryName(New Uri(GetType(Host).Assembly.CodeBase).LocalPath) & IO.Path.DirectorySeparatorChar
+        End Function
 
         Function MapPath(ByVal fileName As String) As String
             Return fileName.Replace("\"c, Path.DirectorySeparatorChar)
@@ -77,7 +89,12 @@ Namespace PCDLRN
 
         Public Sub New()
             If Process.GetProcessesByName("PCDLRN").Length = 0 Then
-                Process.Start(GetType(Application).Assembly.Location)
+                ' Off Windows, PCDLRN beside it is the Mono runtime under that name, which names the process.
+                If File.Exists(InstallFolder & "PCDLRN") Then
+                    Process.Start(InstallFolder & "PCDLRN", """" & InstallFolder & "PCDLRN.exe""")
+                Else
+                    Process.Start(InstallFolder & "PCDLRN.exe")
+                End If
                 Dim giveUp As Date = Now.AddSeconds(60)
                 While FindWindow(WindowClass, Nothing) = 0 AndAlso Now < giveUp
                     Threading.Thread.Sleep(100)
@@ -85,10 +102,9 @@ Namespace PCDLRN
             End If
         End Sub
 
-        ' The install folder, with a closing separator.
         Public ReadOnly Property Path As String
             Get
-                Return IO.Path.GetDirectoryName(GetType(Application).Assembly.Location) & IO.Path.DirectorySeparatorChar
+                Return InstallFolder
             End Get
         End Property
 

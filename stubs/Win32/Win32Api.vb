@@ -23,9 +23,10 @@ Public Module Win32Api
 
     Private Function ReadLines(ByVal fileName As String, ByRef encoding As Encoding) As List(Of String)
         Dim lines As New List(Of String)
-        encoding = Encoding.Default
+        ' Without a byte order mark the file is read and written as UTF-8 without one.
+        encoding = New UTF8Encoding(False)
         If Not File.Exists(fileName) Then Return lines
-        Using reader As New StreamReader(fileName, Encoding.Default, True)
+        Using reader As New StreamReader(fileName, encoding, True)
             While Not reader.EndOfStream
                 lines.Add(reader.ReadLine())
             End While

@@ -1,0 +1,2 @@
+COMMENT||Read the position of the CMM
+POINT|ACTCMM|120.500|-35.250|410.000
