@@ -3,6 +3,7 @@
 ' taken or longer than 31 characters is refused as Excel refuses it; SaveAs writes the workbook
 ' format under the name given, .XLS included.
 Imports System.Collections.Generic
+Imports System.Linq
 Imports System.IO
 Imports System.Runtime.InteropServices
 Imports ClosedXML.Excel
@@ -203,8 +204,10 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
+        ' Whole columns such as "B:G" are styled as columns, as Excel keeps them.
         Public ReadOnly Property Range(ByVal Cell1 As String) As Range
             Get
+                If Not Cell1.Any(AddressOf Char.IsDigit) Then Return New Range(Me, Nothing, Sheet.Columns(Cell1))
                 Return New Range(Me, Sheet.Range(Cell1))
             End Get
         End Property
@@ -242,12 +245,20 @@ Namespace Microsoft.Office.Interop.Excel
     Public Class Range
         Private ReadOnly m_Sheet As Worksheet
         Private ReadOnly m_Range As IXLRange
+        Private ReadOnly m_Columns As IXLColumns
 
-        ' A Nothing range stands for all the cells of the sheet.
-        Friend Sub New(ByVal sheet As Worksheet, ByVal range As IXLRange)
+        ' A Nothing range stands for all the cells of the sheet, or for the columns given.
+        Friend Sub New(ByVal sheet As Worksheet, ByVal range As IXLRange, Optional ByVal columns As IXLColumns = Nothing)
             m_Sheet = sheet
             m_Range = range
+            m_Columns = columns
         End Sub
+
+        Private ReadOnly Property Style As IXLStyle
+            Get
+                Return If(m_Columns IsNot Nothing, m_Columns.Style, m_Range.Style)
+            End Get
+        End Property
 
         ' The cell at RowIndex, ColumnIndex counted from this range; assigning sets its value.
         Default Public Property Item(ByVal RowIndex As Object, ByVal ColumnIndex As Object) As Object
@@ -277,13 +288,13 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public ReadOnly Property Font As Font
             Get
-                Return New Font(m_Range.Style.Font)
+                Return New Font(Style.Font)
             End Get
         End Property
 
         Public ReadOnly Property Interior As Interior
             Get
-                Return New Interior(m_Range.Style.Fill)
+                Return New Interior(Style.Fill)
             End Get
         End Property
 
@@ -296,9 +307,9 @@ Namespace Microsoft.Office.Interop.Excel
         Public WriteOnly Property HorizontalAlignment As Object
             Set(ByVal value As Object)
                 Select Case CInt(value)
-                    Case Constants.xlLeft : m_Range.Style.Alignment.Horizontal = XLAlignmentHorizontalValues.Left
-                    Case Constants.xlCenter : m_Range.Style.Alignment.Horizontal = XLAlignmentHorizontalValues.Center
-                    Case Constants.xlRight : m_Range.Style.Alignment.Horizontal = XLAlignmentHorizontalValues.Right
+                    Case Constants.xlLeft : Style.Alignment.Horizontal = XLAlignmentHorizontalValues.Left
+                    Case Constants.xlCenter : Style.Alignment.Horizontal = XLAlignmentHorizontalValues.Center
+                    Case Constants.xlRight : Style.Alignment.Horizontal = XLAlignmentHorizontalValues.Right
                 End Select
             End Set
         End Property
@@ -306,8 +317,8 @@ Namespace Microsoft.Office.Interop.Excel
         Public WriteOnly Property VerticalAlignment As Object
             Set(ByVal value As Object)
                 Select Case CInt(value)
-                    Case Constants.xlCenter : m_Range.Style.Alignment.Vertical = XLAlignmentVerticalValues.Center
-                    Case Else : m_Range.Style.Alignment.Vertical = XLAlignmentVerticalValues.Bottom
+                    Case Constants.xlCenter : Style.Alignment.Vertical = XLAlignmentVerticalValues.Center
+                    Case Else : Style.Alignment.Vertical = XLAlignmentVerticalValues.Bottom
                 End Select
             End Set
         End Property
@@ -315,6 +326,10 @@ Namespace Microsoft.Office.Interop.Excel
         ' Sets the width of every column the range spans.
         Public WriteOnly Property ColumnWidth As Double
             Set(ByVal value As Double)
+                If m_Columns IsNot Nothing Then
+                    m_Columns.Width = value
+                    Return
+                End If
                 For c As Integer = m_Range.RangeAddress.FirstAddress.ColumnNumber To m_Range.RangeAddress.LastAddress.ColumnNumber
                     m_Sheet.Sheet.Column(c).Width = value
                 Next
@@ -323,22 +338,22 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public Property NumberFormat As Object
             Get
-                Return m_Range.Style.NumberFormat.Format
+                Return Style.NumberFormat.Format
             End Get
             Set(ByVal value As Object)
-                m_Range.Style.NumberFormat.Format = CStr(value)
+                Style.NumberFormat.Format = CStr(value)
             End Set
         End Property
 
         Public WriteOnly Property WrapText As Boolean
             Set(ByVal value As Boolean)
-                m_Range.Style.Alignment.WrapText = value
+                Style.Alignment.WrapText = value
             End Set
         End Property
 
         Public WriteOnly Property Orientation As Integer
             Set(ByVal value As Integer)
-                m_Range.Style.Alignment.TextRotation = value
+                Style.Alignment.TextRotation = value
             End Set
         End Property
 
@@ -347,7 +362,7 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public WriteOnly Property ShrinkToFit As Boolean
             Set(ByVal value As Boolean)
-                m_Range.Style.Alignment.ShrinkToFit = value
+                Style.Alignment.ShrinkToFit = value
             End Set
         End Property
     End Class
