@@ -66,6 +66,7 @@ Module EDM_Languages
 		CheckCMD.TextCommentCMD = GetValueFromFile("COMMANDS", "TextCommentCMD", Language_File_Name)
 		CheckCMD.LoopCMD = GetValueFromFile("COMMANDS", "LoopCMD", Language_File_Name)
 		CheckCMD.MessageCMD = GetValueFromFile("COMMANDS", "MessageCMD", Language_File_Name)
+		UpdateLanguage()
 	End Sub
 	
 	Public Function LANG(ByRef Code As Integer) As String

@@ -106,6 +106,8 @@ Execution_Completed:
                 If Not IfFolderExists(TODAY_DIR) Then Call MkDir(TODAY_DIR)
                 If SkipPDF Then
                     FpathFname = MESS_FILE_F
+                    ' With Word output chosen the text report is the job's document.
+                    Call CopyFile(MY_CMM_OUT, MESS_FILE_F)
                 Else
                     FpathFname = MESS_FILE_PDF
                     If PDF_Printer Then

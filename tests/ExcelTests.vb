@@ -6,12 +6,13 @@ Public Class ExcelTests
     Implements IDisposable
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        HS_OfficeFunctions.ClosePCDMIS()
-        PcdmisTests.WaitUntil(Function() Not DetectPCDMIS())
+        ClosePcdmis()
     End Sub
 
-    <Fact>
-    Public Sub OffsetsReportHoldsHeaderDimensionsAndOffsets()
+    Private ReadOnly ReportFile As String = Path.Combine(Path.GetTempPath(), "P100_F_test.XLS")
+
+    ' EXCEL_GEN over one electrode cut, as RunPartProgramOffsets leaves the program's state.
+    Private Sub WriteReport()
         BeforeLicenceCheck()
         DORLALIN.My.MyProject.Forms.MainPage.InitMySession()
         Assert.True(LoadPCDMIS())
@@ -23,11 +24,14 @@ Public Class ExcelTests
         ReDim WKP_LOC(50) : WKP_LOC(0) = 1 : WKP_LOC(1) = 1
         ReDim PALLET_SN(1)
         Obj_Messung.VALX = 0.012 : Obj_Messung.VALY = -0.005 : Obj_Messung.VALZ = 0 : Obj_Messung.VALA = 0 : Obj_Messung.VALB = 0 : Obj_Messung.VALC = 0.25
-        Dim file As String = Path.Combine(Path.GetTempPath(), "P100_F_test.XLS")
-        HS_MeasurementProcess.EXCEL_GEN(file)
+        HS_MeasurementProcess.EXCEL_GEN(ReportFile)
         PCD_PART.Close()
+    End Sub
 
-        Using book As New XLWorkbook(New MemoryStream(IO.File.ReadAllBytes(file)))
+    <Fact>
+    Public Sub OffsetsReportHoldsHeaderDimensionsAndOffsets()
+        OnUi(AddressOf WriteReport)
+        Using book As New XLWorkbook(New MemoryStream(IO.File.ReadAllBytes(ReportFile)))
             Assert.Equal({"OFFSETS_1"}, book.Worksheets.Select(Function(s) s.Name).ToArray())
             Dim sheet = book.Worksheet(1)
             Assert.Equal(EDM_Languages.LANG(9132), sheet.Cell(3, 1).GetString())

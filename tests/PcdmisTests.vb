@@ -5,15 +5,8 @@ Public Class PcdmisTests
     Implements IDisposable
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        HS_OfficeFunctions.ClosePCDMIS()
-        WaitUntil(Function() Not DetectPCDMIS())
+        ClosePcdmis()
     End Sub
-
-    Private Shared Function Program(ParamArray lines As String()) As String
-        Dim file As String = Path.Combine(Path.GetTempPath(), "pcdmis-test-" & Guid.NewGuid().ToString("N") & ".PRG")
-        IO.File.WriteAllLines(file, lines)
-        Return file
-    End Function
 
     Private Shared Sub OpenProgram(file As String)
         Assert.True(LoadPCDMIS())
@@ -27,21 +20,12 @@ Public Class PcdmisTests
 
     <Fact>
     Public Sub PcdmisIsDetectedOnlyWhileItRuns()
-        HS_OfficeFunctions.ClosePCDMIS()
-        WaitUntil(Function() Not DetectPCDMIS())
+        ClosePcdmis()
         Assert.False(DetectPCDMIS())
         Assert.True(LoadPCDMIS())
         Assert.True(DetectPCDMIS())
-        HS_OfficeFunctions.ClosePCDMIS()
-        WaitUntil(Function() Not DetectPCDMIS())
+        ClosePcdmis()
         Assert.False(DetectPCDMIS())
-    End Sub
-
-    Friend Shared Sub WaitUntil(condition As Func(Of Boolean))
-        Dim giveUp As Date = Now.AddSeconds(20)
-        While Not condition() AndAlso Now < giveUp
-            Threading.Thread.Sleep(50)
-        End While
     End Sub
 
     <Fact>
