@@ -3,7 +3,8 @@ Option Explicit On
 Imports Microsoft.VisualBasic.Compatibility
 Friend Class HS_MeasWKP
 	Inherits System.Windows.Forms.Form
-	Public CanSeq As Boolean
+	' Shared, so that the main form still reads it once Stop has closed the dialog.
+	Public Shared CanSeq As Boolean
 	Private LANG_NR As Integer
 	Private DIA_TITLE As String
 	Private f_IsInitializing As Boolean

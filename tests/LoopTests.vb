@@ -24,37 +24,8 @@ Public Class LoopTests
         Return (CellFolder("prg") & name).Replace("/"c, "\"c)
     End Function
 
-    ' Each request is the answer file to wait for, then the request's lines. Returns each request's
-    ' answers: ACK, then the keys of CMM_RES.TXT and CMM_END.TXT.
     Private Function Exchange(ParamArray requests As String()()) As List(Of Dictionary(Of String, String))
-        Dim ex As String = CellFolder("ex")
-        Dim answers As New List(Of Dictionary(Of String, String))
-        Dim controller As New Thread(
-            Sub()
-                For Each request As String() In requests
-                    For Each name As String In {"CMM_ACK.TXT", "CMM_RES.TXT", "CMM_END.TXT"}
-                        File.Delete(ex & name)
-                    Next
-                    File.WriteAllLines(ex & "CMM_CMD.TMP", request.Skip(1))
-                    File.Move(ex & "CMM_CMD.TMP", ex & "CMM_CMD.TXT")
-                    WaitUntil(Function() File.Exists(ex & request(0)) AndAlso Not File.Exists(ex & "CMM_CMD.TXT"), 90)
-                    Thread.Sleep(500)
-                    Dim answer As New Dictionary(Of String, String)
-                    For Each name As String In {"CMM_ACK.TXT", "CMM_RES.TXT", "CMM_END.TXT"}
-                        If Not File.Exists(ex & name) Then Continue For
-                        For Each line As String In File.ReadAllLines(ex & name).Where(Function(l) l.Trim() <> "")
-                            If line.Contains("=") Then answer(line.Split("="c)(0)) = line.Substring(line.IndexOf("="c) + 1) Else If name = "CMM_ACK.TXT" Then answer("ACK") = line
-                        Next
-                    Next
-                    answers.Add(answer)
-                Next
-                File.WriteAllText(ex & "CMM_CMD.TXT", "REQUEST=CMM_BREAK")
-            End Sub)
-        controller.Start()
-        OnUi(Sub() m_Page.OptionChk(2).Checked = True)
-        controller.Join()
-        Assert.Equal(99, ActiveOption)
-        Return answers
+        Return Session.Exchange(m_Page, requests)
     End Function
 
     <Fact>

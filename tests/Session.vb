@@ -35,10 +35,13 @@ Friend Module Session
             .DataExchangeFolder = CellFolder("ex") : .OffsetsFolder = CellFolder("off") : .ReportsFolder = CellFolder("rep")
             .SkipXLS_output = False : .AlwaysCheck_SPH = False : .QualityCheck_PCD = True : .DefPark = True
         End With
-        Microsoft.Win32.Registry.SetValue("HKEY_CURRENT_USER\DORLALIN\Options", "PDFDirectory", CellFolder("rep"))
+        For Each value In {("PDFDirectory", CObj(CellFolder("rep"))), ("PCD_LastStatus", CObj(1)), ("CMM_LastStatus", CObj(1))}
+            Microsoft.Win32.Registry.SetValue("HKEY_CURRENT_USER\DORLALIN\Options", value.Item1, value.Item2)
+        Next
+        Shown.Clear()
         Dim page As MainPage = DORLALIN.My.MyProject.Forms.MainPage
         Dim load As MethodInfo = GetType(MainPage).GetMethod("MainPage_Load", BindingFlags.NonPublic Or BindingFlags.Instance)
-        GetType(Windows.Forms.Form).GetEvent("Load").RemoveEventHandler(page, [Delegate].CreateDelegate(GetType(EventHandler), page, load))
+        GetType(Form).GetEvent("Load").RemoveEventHandler(page, [Delegate].CreateDelegate(GetType(EventHandler), page, load))
         page.LoadAfterLicenceCheck()
         Return page
     End Function
@@ -68,6 +71,83 @@ Friend Module Session
         End Using
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
+
+    ' What the message boxes said while OnUi answered them.
+    Public ReadOnly Shown As New List(Of String)
+
+    ' Runs the action on the UI thread while a timer there answers what the program shows: each
+    ' message box in turn gets the next of replies; any other form besides the main form is handed
+    ' to onForm, again on later ticks until it returns True. A failure there fails the action.
+    Sub OnUi(action As Action, replies As DialogResult(), Optional onForm As Func(Of Form, Boolean) = Nothing)
+        OnUi(Sub()
+                 Dim answers As New Queue(Of DialogResult)(replies)
+                 Dim handled As New HashSet(Of Form)
+                 Dim failure As Exception = Nothing
+                 Dim timer As New Windows.Forms.Timer With {.Interval = 200}
+                 AddHandler timer.Tick,
+                     Sub()
+                         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                             If Not f.Visible OrElse handled.Contains(f) OrElse TypeOf f Is MainPage OrElse failure IsNot Nothing Then Continue For
+                             handled.Add(f)
+                             If f.GetType().Name = "MessageBoxForm" Then
+                                 Shown.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                 f.DialogResult = answers.Dequeue()
+                             ElseIf onForm IsNot Nothing Then
+                                 ' Outside the tick, so that dialogs the form opens get answered too.
+                                 Dim form As Form = f
+                                 form.BeginInvoke(Sub()
+                                                      Try
+                                                          If Not onForm(form) Then handled.Remove(form)
+                                                      Catch ex As Exception
+                                                          failure = ex
+                                                      End Try
+                                                  End Sub)
+                             End If
+                         Next
+                     End Sub
+                 timer.Start()
+                 Try
+                     action()
+                 Finally
+                     timer.Dispose()
+                 End Try
+                 If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+             End Sub)
+    End Sub
+
+    ' Runs the request loop (option 2) while a cell controller on another thread writes each
+    ' request into EXDIR\CMM_CMD.TXT and then CMM_BREAK. Each request is the answer file to wait for, then the request's lines. Returns each request's
+    ' answers: ACK, then the keys of CMM_RES.TXT and CMM_END.TXT.
+    Function Exchange(page As MainPage, ParamArray requests As String()()) As List(Of Dictionary(Of String, String))
+        Dim ex As String = CellFolder("ex")
+        Dim answers As New List(Of Dictionary(Of String, String))
+        Dim controller As New Thread(
+            Sub()
+                For Each request As String() In requests
+                    For Each name As String In {"CMM_ACK.TXT", "CMM_RES.TXT", "CMM_END.TXT"}
+                        File.Delete(ex & name)
+                    Next
+                    File.WriteAllLines(ex & "CMM_CMD.TMP", request.Skip(1))
+                    File.Move(ex & "CMM_CMD.TMP", ex & "CMM_CMD.TXT")
+                    WaitUntil(Function() File.Exists(ex & request(0)) AndAlso Not File.Exists(ex & "CMM_CMD.TXT"), 90)
+                    Thread.Sleep(500)
+                    Dim answer As New Dictionary(Of String, String)
+                    For Each name As String In {"CMM_ACK.TXT", "CMM_RES.TXT", "CMM_END.TXT"}
+                        If Not File.Exists(ex & name) Then Continue For
+                        For Each line As String In File.ReadAllLines(ex & name).Where(Function(l) l.Trim() <> "")
+                            If line.Contains("=") Then answer(line.Split("="c)(0)) = line.Substring(line.IndexOf("="c) + 1) Else If name = "CMM_ACK.TXT" Then answer("ACK") = line
+                        Next
+                    Next
+                    answers.Add(answer)
+                Next
+                File.WriteAllText(ex & "CMM_CMD.TXT", "REQUEST=CMM_BREAK")
+            End Sub)
+        controller.Start()
+        OnUi(Sub() page.OptionChk(2).Checked = True)
+        controller.Join()
+        Assert.Equal(99, HS_PCDMIS.ActiveOption)
+        Return answers
+    End Function
 
     Function Program(ParamArray lines As String()) As String
         Dim file As String = Path.Combine(Path.GetTempPath(), "test-" & Guid.NewGuid().ToString("N") & ".PRG")

@@ -1,0 +1,84 @@
+Imports System.Threading
+Imports Microsoft.Win32
+Imports DORLALIN
+Imports DORLALIN.HS_PCDMIS
+
+' The jobs that end the program (End) run in a process of their own: the real program for its
+' start, else this assembly, which starts the main form right behind the licence check.
+Friend Module ChildProcess
+    Sub Main(args As String())
+        Dim page As MainPage = Nothing
+        OnUi(Sub() page = StartMainPage())
+        Select Case args(0)
+            Case "exit"
+                CUSTOMER.HOME_X = 33
+                OnUi(Sub() page.ExitMenu.PerformClick())
+            Case "hasp"
+                RegisterWindow("#32770", "HASP Protection System")
+                Thread.Sleep(Timeout.Infinite)
+        End Select
+    End Sub
+End Module
+
+Public Class ChildProcessTests
+    Private Shared Function Xdotool(arguments As String) As String
+        Dim run As Process = Process.Start(New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+        Dim output As String = run.StandardOutput.ReadToEnd()
+        run.WaitForExit()
+        Return If(run.ExitCode = 0, output.Trim(), Nothing)
+    End Function
+
+    ' Starts the program (with MONO_IOMAP from this process), presses Enter on each message box
+    ' titled DORLALIN (DORLALIN.Tests in the tests' own process) as it comes, and returns how many
+    ' it answered before the process ended.
+    Private Shared Function AnswerUntilEnd(program As String, arguments As String) As Integer
+        Dim child As Process = Process.Start(New ProcessStartInfo("mono", program & " " & arguments) With {.UseShellExecute = False, .WorkingDirectory = ROOT_DIR})
+        Dim answered As Integer = 0
+        Dim giveUp As Date = Now.AddSeconds(90)
+        While Not child.HasExited AndAlso Now < giveUp
+            Dim box As String = Xdotool("search --onlyvisible --name ^DORLALIN(.Tests)?$")
+            If String.IsNullOrEmpty(box) Then
+                child.WaitForExit(500)
+                Continue While
+            End If
+            box = box.Split(ChrW(10))(0)
+            Xdotool("windowfocus " & box & " key Return")
+            answered += 1
+            WaitUntil(Function() child.HasExited OrElse Xdotool("getwindowname " & box) Is Nothing)
+        End While
+        Assert.True(child.HasExited)
+        Return answered
+    End Function
+
+    <Fact>
+    Public Sub StartEndsAtTheLicenceCheckAfterTheRestartLimitIsSet()
+        BeforeLicenceCheck()
+        Assert.Equal(1, AnswerUntilEnd(ROOT_DIR & "DORLALIN.exe", ""))
+        Assert.Equal(2, AnswerUntilEnd(ROOT_DIR & "DORLALIN.exe", "7000 -f n"))
+    End Sub
+
+    <Fact>
+    Public Sub ExitSavesTheConfigurationAndClosesPcdmis()
+        BeforeLicenceCheck()
+        Dim config As String = ROOT_DIR & "Customer/CMM.CFG"
+        Dim saved As String = File.ReadAllText(config)
+        Try
+            Assert.Equal(0, AnswerUntilEnd(ROOT_DIR & "DORLALIN.Tests.exe", "exit"))
+            Assert.Equal("33", HS_OfficeFunctions.GetValueFromFile("HOME", "X_VAL", config))
+        Finally
+            File.WriteAllText(config, saved)
+        End Try
+        Assert.Equal(CellFolder("ex"), Registry.GetValue("HKEY_CURRENT_USER\DORLALIN\Options", "ExchangeFolder", ""))
+        WaitUntil(Function() Process.GetProcessesByName("PCDLRN").Length = 0)
+        Assert.Empty(Process.GetProcessesByName("PCDLRN"))
+    End Sub
+
+    <Fact>
+    Public Sub HaspDialogEndsTheProgramOnceTheWatchRuns()
+        ' This process's own watch would see the child's dialog too.
+        iWatch = Nothing
+        BeforeLicenceCheck()
+        Assert.Equal(1, AnswerUntilEnd(ROOT_DIR & "DORLALIN.Tests.exe", "hasp"))
+        ClosePcdmis()
+    End Sub
+End Class
