@@ -24,7 +24,8 @@ Public Class PcdmisTests
         Assert.False(DetectPCDMIS())
         Assert.True(LoadPCDMIS())
         Assert.True(DetectPCDMIS())
-        ClosePcdmis()
+        OnUi(Sub() HS_OfficeFunctions.ClosePCDMIS())
+        WaitUntil(Function() Not DetectPCDMIS())
         Assert.False(DetectPCDMIS())
     End Sub
 

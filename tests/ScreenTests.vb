@@ -69,6 +69,8 @@ Public Class ScreenTests
              Function(f)
                  Dim d As STARTUP_DLG = CType(f, STARTUP_DLG)
                  d.SELDataExchangeFolder.Text = CellFolder("ex2")
+                 ' From text output to Word output (the dialog keeps the last choice shown).
+                 d.Enable_TXT.Checked = True
                  d.Enable_WORD.Checked = True
                  d.PARK_DCC.Checked = True
                  d.OKButton.PerformClick()
@@ -239,6 +241,7 @@ Public Class ScreenTests
     Public Sub DocumentResultsOpensTheLastJobsDocument()
         OnUi(Sub() m_Page.OptionChk(0).Checked = True, {},
              Function(f)
+                 CType(f, STARTUP_DLG).Enable_TXT.Checked = True
                  CType(f, STARTUP_DLG).Enable_WORD.Checked = True
                  CType(f, STARTUP_DLG).OKButton.PerformClick()
                  Return True

@@ -47,7 +47,7 @@ Friend Module Session
     End Function
 
     ' Runs the action on the thread that owns the program's forms.
-    Sub OnUi(action As Action)
+    Private Sub RunOnUiThread(action As Action)
         If m_UiThread Is Nothing Then
             m_UiThread = New Thread(Sub()
                                         For Each item As Action In Work.GetConsumingEnumerable()
@@ -76,22 +76,26 @@ Friend Module Session
     Public ReadOnly Shown As New List(Of String)
 
     ' Runs the action on the UI thread while a timer there answers what the program shows: each
-    ' message box in turn gets the next of replies; any other form besides the main form is handed
-    ' to onForm, again on later ticks until it returns True. A failure there fails the action.
-    Sub OnUi(action As Action, replies As DialogResult(), Optional onForm As Func(Of Form, Boolean) = Nothing)
-        OnUi(Sub()
-                 Dim answers As New Queue(Of DialogResult)(replies)
+    ' message box in turn gets the next of replies (one more fails the action); any other form
+    ' besides the main form is handed to onForm, again on later ticks until it returns True.
+    Sub OnUi(action As Action, Optional replies As DialogResult() = Nothing, Optional onForm As Func(Of Form, Boolean) = Nothing)
+        RunOnUiThread(Sub()
+                 Dim answers As New Queue(Of DialogResult)(If(replies, {}))
                  Dim handled As New HashSet(Of Form)
+                 ' A form is answered from its second tick on, once its Load and Activated have run.
+                 Dim seen As New HashSet(Of Form)
                  Dim failure As Exception = Nothing
                  Dim timer As New Windows.Forms.Timer With {.Interval = 200}
                  AddHandler timer.Tick,
                      Sub()
                          For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
                              If Not f.Visible OrElse handled.Contains(f) OrElse TypeOf f Is MainPage OrElse failure IsNot Nothing Then Continue For
+                             If seen.Add(f) Then Continue For
                              handled.Add(f)
                              If f.GetType().Name = "MessageBoxForm" Then
                                  Shown.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                                 f.DialogResult = answers.Dequeue()
+                                 If answers.Count = 0 Then failure = New Exception("Unexpected message: " & Shown.Last())
+                                 f.DialogResult = If(answers.Count = 0, DialogResult.OK, answers.Dequeue())
                              ElseIf onForm IsNot Nothing Then
                                  ' Outside the tick, so that dialogs the form opens get answered too.
                                  Dim form As Form = f
@@ -162,13 +166,11 @@ Friend Module Session
         End While
     End Sub
 
+    ' Ends the PC-DMIS stand-in's process, as a test's clean-up.
     Sub ClosePcdmis()
-        Try
-            HS_OfficeFunctions.ClosePCDMIS()
-        Catch ex As InvalidOperationException
-            ' KillProcessNet reads every process; one that ended meanwhile throws. Try once more.
-            HS_OfficeFunctions.ClosePCDMIS()
-        End Try
+        For Each running As Process In Process.GetProcessesByName("PCDLRN")
+            running.Kill()
+        Next
         WaitUntil(Function() Not HS_OfficeFunctions.DetectPCDMIS())
     End Sub
 End Module
