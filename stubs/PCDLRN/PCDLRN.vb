@@ -88,7 +88,7 @@ Namespace PCDLRN
         Public ReadOnly Property PartPrograms As New PartPrograms
 
         Public Sub New()
-            If Process.GetProcessesByName("PCDLRN").Length = 0 Then
+            If FindWindow(WindowClass, Nothing) = 0 Then
                 ' Off Windows, PCDLRN beside it is the Mono runtime under that name, which names the process.
                 If File.Exists(InstallFolder & "PCDLRN") Then
                     Process.Start(InstallFolder & "PCDLRN", """" & InstallFolder & "PCDLRN.exe""")

@@ -166,7 +166,7 @@ Public Module Win32Api
             Dim alive As Boolean
             Try
                 alive = Not Process.GetProcessById(CInt(name(0))).HasExited
-            Catch ex As ArgumentException
+            Catch ex As Exception
                 alive = False
             End Try
             If Not alive Then
