@@ -21,6 +21,13 @@ Friend Module ChildProcess
 End Module
 
 Public Class ChildProcessTests
+    Implements IDisposable
+
+    ' The child's PC-DMIS outlives it.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ClosePcdmis()
+    End Sub
+
     ' Starts the program (with MONO_IOMAP from this process), presses Enter on each message box
     ' titled DORLALIN (DORLALIN.Tests in the tests' own process) until it goes, and returns how
     ' many boxes it answered before the process ended. Each xdotool waits or lingers, so that no
@@ -42,7 +49,9 @@ Public Class ChildProcessTests
             Process.Start(New ProcessStartInfo("xdotool", "windowfocus " & box & " key Return sleep 2") With {.UseShellExecute = False}).WaitForExit()
         End While
         child.WaitForExit(5000)
-        Assert.True(child.HasExited)
+        Dim ended As Boolean = child.HasExited
+        If Not ended Then child.Kill()
+        Assert.True(ended)
         Return answered.Count
     End Function
 
@@ -75,6 +84,5 @@ Public Class ChildProcessTests
         iWatch = Nothing
         BeforeLicenceCheck()
         Assert.InRange(AnswerUntilEnd(ROOT_DIR & "DORLALIN.Tests.exe", "hasp"), 1, 2)
-        ClosePcdmis()
     End Sub
 End Class

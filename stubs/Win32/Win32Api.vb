@@ -147,7 +147,10 @@ Public Module Win32Api
         Directory.CreateDirectory(WindowsFolder)
         Dim pid As Integer = Process.GetCurrentProcess().Id
         m_WindowCount += 1
-        File.WriteAllLines(Path.Combine(WindowsFolder, pid & "-" & m_WindowCount & ".window"), {className, caption})
+        ' Written aside and moved in, so that FindWindow never reads half a window.
+        Dim file As String = Path.Combine(WindowsFolder, pid & "-" & m_WindowCount & ".window")
+        IO.File.WriteAllLines(file & ".new", {className, caption})
+        IO.File.Move(file & ".new", file)
         Return pid * 100 + m_WindowCount
     End Function
 
@@ -170,10 +173,18 @@ Public Module Win32Api
                 alive = False
             End Try
             If Not alive Then
-                IO.File.Delete(file)
+                Try
+                    IO.File.Delete(file)
+                Catch ex As IOException
+                End Try
                 Continue For
             End If
-            Dim lines As String() = IO.File.ReadAllLines(file)
+            Dim lines As String()
+            Try
+                lines = IO.File.ReadAllLines(file)
+            Catch ex As IOException
+                Continue For
+            End Try
             If (lpClassName Is Nothing OrElse lines(0) = lpClassName) AndAlso (lpWindowName Is Nothing OrElse lines(1) = lpWindowName) Then
                 Return CInt(name(0)) * 100 + CInt(name(1))
             End If
