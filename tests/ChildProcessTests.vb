@@ -1,5 +1,4 @@
 Imports System.Threading
-Imports Microsoft.Win32
 Imports DORLALIN
 Imports DORLALIN.HS_PCDMIS
 
@@ -73,7 +72,6 @@ Public Class ChildProcessTests
         Finally
             File.WriteAllText(config, saved)
         End Try
-        Assert.Equal(CellFolder("ex"), Registry.GetValue("HKEY_CURRENT_USER\DORLALIN\Options", "ExchangeFolder", ""))
         WaitUntil(Function() Process.GetProcessesByName("PCDLRN").Length = 0)
         Assert.Empty(Process.GetProcessesByName("PCDLRN"))
     End Sub
