@@ -2,8 +2,8 @@
 ' machine without Windows. Same names and compatible signatures; a managed function cannot fill a
 ' ByVal String as a Declare does, so output buffers are ByRef.
 ' Windows: the stand-ins register theirs with RegisterWindow; each is a file "<pid>-<n>.window"
-' holding class and caption on two lines in the folder WindowsFolder, and it lasts until
-' DestroyWindow or the end of its process. Its handle is pid * 100 + n.
+' holding class and caption on two lines in the folder WindowsFolder, and it lasts as long as
+' its process. Its handle is pid * 100 + n.
 Imports System.Collections.Generic
 Imports System.Diagnostics
 Imports System.IO
@@ -11,7 +11,7 @@ Imports System.Text
 
 Public Module Win32Api
 
-    Public ReadOnly WindowsFolder As String = Path.Combine(Path.GetTempPath(), "Win32Windows")
+    Private ReadOnly WindowsFolder As String = Path.Combine(Path.GetTempPath(), "Win32Windows")
     Private m_WindowCount As Integer
 
     ' Backslashes in a Windows file name become this machine's separator.
@@ -152,13 +152,6 @@ Public Module Win32Api
         IO.File.WriteAllLines(file & ".new", {className, caption})
         IO.File.Move(file & ".new", file)
         Return pid * 100 + m_WindowCount
-    End Function
-
-    Public Function DestroyWindow(ByVal hWnd As Integer) As Integer
-        Dim file As String = Path.Combine(WindowsFolder, (hWnd \ 100) & "-" & (hWnd Mod 100) & ".window")
-        If Not IO.File.Exists(file) Then Return 0
-        IO.File.Delete(file)
-        Return 1
     End Function
 
     ' A Nothing class or caption matches any. Windows of ended processes are removed on the way.
