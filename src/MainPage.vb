@@ -520,6 +520,9 @@ Partial Friend Class MainPage
         ' option.
         If eventSender.Checked Then
             Dim Index As Short = OptionChk.GetIndex(eventSender)
+            ' Under Mono the clicked picture or button keeps the mouse capture while the option
+            ' waits, so clicks on Stop or on the option's dialog would go back to it.
+            OptionImg(Index).Capture = False : OptionChk(Index).Capture = False
 
             Call HS_PCDMIS.CLEAR_SLMESS()
 

@@ -47,14 +47,19 @@ Public Class LoopTests
 
     <Fact>
     Public Sub StopEndsTheWaitForRequests()
-        Dim stopper As New Thread(Sub()
-                                      Thread.Sleep(2000)
-                                      m_Page.BeginInvoke(Sub() m_Page.StopButton.PerformClick())
-                                  End Sub)
-        stopper.Start()
-        OnUi(Sub() m_Page.OptionChk(2).Checked = True)
+        Dim stopped As Boolean
+        WhileOperatorClicks(Sub()
+                                XClick(m_Page.OptionImg(2))
+                                WaitUntil(Function() ActiveOption = 2)
+                                XClick(m_Page.StopButton)
+                                WaitUntil(Function() ActiveOption = 99, 10)
+                                stopped = ActiveOption = 99
+                                ' Else the cell ends the loop.
+                                If Not stopped Then File.WriteAllText(CellFolder("ex") & "CMM_CMD.TXT", "REQUEST=CMM_BREAK")
+                                WaitUntil(Function() ActiveOption = 99)
+                            End Sub)
+        Assert.True(stopped)
         Assert.False(WaitingLoopIsActive)
-        Assert.Equal(99, ActiveOption)
     End Sub
 
     <Fact>

@@ -221,20 +221,33 @@ Public Class ScreenTests
         File.WriteAllLines(program, {"LABEL|PARAM", "COMMENT||x", "ASSIGN||PAM|""x""", "ASSIGN||COMM|""y""", "LABEL|END_PARAM", "COMMENT||align chuck 1"})
         ChuckPartProgram1 = program.Replace("/"c, "\"c)
         ChuckPartProgram2 = (CellFolder("prg") & "CHUCK2_ALN.PRG").Replace("/"c, "\"c)
-        Dim refused As Boolean
-        OnUi(Sub() m_Page.OptionChk(3).Checked = True, {},
-             Function(f)
-                 Dim chucks As HS_AlignChucks = CType(f, HS_AlignChucks)
-                 chucks.ChuckOption(1).CheckState = CheckState.Checked
-                 chucks.GoButton.PerformClick()
-                 refused = chucks.Visible AndAlso m_Page.ERRORS.Text = EDM_Languages.LANG(2001)
-                 chucks.ChuckOption(0).CheckState = CheckState.Checked
-                 chucks.GoButton.PerformClick()
-                 Return True
-             End Function)
+        Dim refused, ran, stopped As Boolean
+        WhileOperatorClicks(Sub()
+                                Dim chucks As Func(Of HS_AlignChucks) = Function() OnForms(Function() Application.OpenForms.OfType(Of HS_AlignChucks)().FirstOrDefault())
+                                XClick(m_Page.OptionImg(3))
+                                WaitUntil(Function() chucks() IsNot Nothing)
+                                XClick(chucks().ChuckOpImg(1))
+                                XClick(chucks().GoButton)
+                                WaitUntil(Function() OnForms(Function() m_Page.ERRORS.Text) = EDM_Languages.LANG(2001), 10)
+                                refused = OnForms(Function() m_Page.ERRORS.Text) = EDM_Languages.LANG(2001) AndAlso chucks() IsNot Nothing
+                                XClick(chucks().ChuckOpImg(0))
+                                XClick(chucks().GoButton)
+                                WaitUntil(Function() ActiveOption = 99, 10)
+                                ran = OnForms(Function() m_Page.SLMESS(9).Text) = EDM_Languages.LANG(2005)
+                                ' A dialog that takes no clicks is closed from the program.
+                                If chucks() IsNot Nothing Then m_Page.Invoke(Sub() chucks().StopButton.PerformClick())
+                                WaitUntil(Function() ActiveOption = 99)
+                                XClick(m_Page.OptionImg(3))
+                                WaitUntil(Function() chucks() IsNot Nothing)
+                                XClick(chucks().StopButton)
+                                WaitUntil(Function() ActiveOption = 99, 10)
+                                stopped = chucks() Is Nothing
+                                If Not stopped Then m_Page.Invoke(Sub() chucks().StopButton.PerformClick())
+                            End Sub)
         Assert.True(refused)
+        Assert.True(ran)
         Assert.Equal(1, ActiveHolder)
-        OnUi(Sub() Assert.Equal(EDM_Languages.LANG(2005), m_Page.SLMESS(9).Text))
+        Assert.True(stopped)
     End Sub
 
     <Fact>

@@ -10,6 +10,7 @@ Friend Module Session
     Public ReadOnly Cell As String = Path.Combine(Path.GetTempPath(), "dorlalin-cell")
     Private ReadOnly Work As New BlockingCollection(Of Action)
     Private m_UiThread As Thread
+    Private m_Page As MainPage
 
     Sub BeforeLicenceCheck()
         HS_GLOBAL.MATRIX_ENHANCED = True
@@ -43,6 +44,7 @@ Friend Module Session
         Dim load As MethodInfo = GetType(MainPage).GetMethod("MainPage_Load", BindingFlags.NonPublic Or BindingFlags.Instance)
         GetType(Form).GetEvent("Load").RemoveEventHandler(page, [Delegate].CreateDelegate(GetType(EventHandler), page, load))
         page.LoadAfterLicenceCheck()
+        m_Page = page
         Return page
     End Function
 
@@ -152,6 +154,38 @@ Friend Module Session
         Assert.Equal(99, HS_PCDMIS.ActiveOption)
         Return answers
     End Function
+
+    ' Runs the operator's clicks on a thread of their own while the forms' thread goes on with the
+    ' program, and returns once they are done.
+    Sub WhileOperatorClicks(clicks As Action)
+        Dim failure As Exception = Nothing
+        Dim operatorThread As New Thread(Sub()
+                                              Try
+                                                  clicks()
+                                              Catch ex As Exception
+                                                  failure = ex
+                                              End Try
+                                          End Sub)
+        operatorThread.Start()
+        OnUi(Sub()
+                 While operatorThread.IsAlive
+                     Application.DoEvents()
+                     Thread.Sleep(20)
+                 End While
+             End Sub)
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
+    ' Reads or does something on the forms' thread, from the operator's.
+    Function OnForms(Of T)(read As Func(Of T)) As T
+        Return CType(m_Page.Invoke(read), T)
+    End Function
+
+    ' A real mouse click on the control's middle, through the X server, from the operator's thread.
+    Sub XClick(control As Control)
+        Dim middle As Drawing.Point = OnForms(Function() control.PointToScreen(New Drawing.Point(control.Width \ 2, control.Height \ 2)))
+        Process.Start(New ProcessStartInfo("xdotool", "mousemove " & middle.X & " " & middle.Y & " click 1") With {.UseShellExecute = False}).WaitForExit()
+    End Sub
 
     Function Program(ParamArray lines As String()) As String
         Dim file As String = Path.Combine(Path.GetTempPath(), "test-" & Guid.NewGuid().ToString("N") & ".PRG")
