@@ -89,10 +89,14 @@ Module WinResize
             Dim Processes As Process() = Process.GetProcesses
             For Each P In Processes
                 ' controllo se trovo il programma tra quelli in funzione
-                If P.ProcessName = NameProcess Then
-                    FindProcessNet = True
-                    Exit Function
-                End If
+                Try
+                    If P.ProcessName = NameProcess Then
+                        FindProcessNet = True
+                        Exit Function
+                    End If
+                Catch E As InvalidOperationException
+                    ' A process that ended after the list was taken is passed over.
+                End Try
             Next
             FindProcessNet = False
         End If
@@ -110,22 +114,26 @@ Module WinResize
         If Not NameProcess = "" Then
             Processes = Process.GetProcesses
             For Each p In Processes
-                System.Console.WriteLine(p.ProcessName)
-                If p.ProcessName = NameProcess Then
-                    ' This call has to come before the comparison below, because it is what
-                    ' refreshes the module-level ProcessInfo.
-                    GetProcessInfo(NameProcess)
+                Try
+                    System.Console.WriteLine(p.ProcessName)
+                    If p.ProcessName = NameProcess Then
+                        ' This call has to come before the comparison below, because it is what
+                        ' refreshes the module-level ProcessInfo.
+                        GetProcessInfo(NameProcess)
 
-                    ' Only the first process with this name is ever looked at (Exit For). It is
-                    ' killed only if its start time text equals the ProcessInfo that
-                    ' GetProcessInfo has just stored, so the False result also covers a start-time
-                    ' mismatch.
-                    If ProcessInfo = p.StartTime.ToString Then
-                        p.Kill()
-                        KillProcessNet = True
+                        ' Only the first process with this name is ever looked at (Exit For). It is
+                        ' killed only if its start time text equals the ProcessInfo that
+                        ' GetProcessInfo has just stored, so the False result also covers a start-time
+                        ' mismatch.
+                        If ProcessInfo = p.StartTime.ToString Then
+                            p.Kill()
+                            KillProcessNet = True
+                        End If
+                        Exit For
                     End If
-                    Exit For
-                End If
+                Catch E As InvalidOperationException
+                    ' A process that ended after the list was taken is passed over.
+                End Try
             Next
         End If
     End Function
@@ -145,11 +153,15 @@ Module WinResize
 
                 For Each P In Processes
                     ' controllo se trovo il programma tra quelli in funzione
-                    If P.ProcessName = NameProcess Then
-                        ProcessInfo = P.StartTime.ToString
-                        GetProcessInfo = P.StartTime
-                        Exit Function
-                    End If
+                    Try
+                        If P.ProcessName = NameProcess Then
+                            ProcessInfo = P.StartTime.ToString
+                            GetProcessInfo = P.StartTime
+                            Exit Function
+                        End If
+                    Catch E As InvalidOperationException
+                        ' A process that ended after the list was taken is passed over.
+                    End Try
                 Next
             Catch E As System.ComponentModel.Win32Exception
                 Dim Ex As New Exception()

@@ -29,23 +29,19 @@ Public Class ChildProcessTests
 
     ' Starts the program (with MONO_IOMAP from this process), presses Enter on each message box
     ' titled DORLALIN (DORLALIN.Tests in the tests' own process) until it goes, and returns how
-    ' many boxes it answered before the process ended. Each xdotool waits or lingers, so that no
-    ' process of the test's ends while the program reads the list of processes.
+    ' many boxes it answered before the process ended.
     Private Shared Function AnswerUntilEnd(program As String, arguments As String) As Integer
         Dim child As Process = Process.Start(New ProcessStartInfo("mono", program & " " & arguments) With {.UseShellExecute = False, .WorkingDirectory = ROOT_DIR})
         Dim answered As New HashSet(Of String)
         Dim giveUp As Date = Now.AddSeconds(90)
         While Not child.HasExited AndAlso Now < giveUp
-            Dim search As Process = Process.Start(New ProcessStartInfo("xdotool", "search --sync --onlyvisible --name ^DORLALIN(.Tests)?$") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            While Not search.WaitForExit(500) AndAlso Not child.HasExited AndAlso Now < giveUp
-            End While
-            If Not search.HasExited Then
-                search.Kill()
-                Exit While
-            End If
+            Dim search As Process = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^DORLALIN(.Tests)?$") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Dim box As String = search.StandardOutput.ReadToEnd().Split(ChrW(10))(0)
-            answered.Add(box)
-            Process.Start(New ProcessStartInfo("xdotool", "windowfocus " & box & " key Return sleep 2") With {.UseShellExecute = False}).WaitForExit()
+            If box <> "" Then
+                answered.Add(box)
+                Process.Start(New ProcessStartInfo("xdotool", "windowfocus " & box & " key Return") With {.UseShellExecute = False}).WaitForExit()
+            End If
+            child.WaitForExit(500)
         End While
         child.WaitForExit(5000)
         Dim ended As Boolean = child.HasExited

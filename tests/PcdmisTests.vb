@@ -65,4 +65,26 @@ Public Class PcdmisTests
         Assert.Equal("-0.010", FLAG.FLG_VAL(3).OOT)
         PCD_PART.Close()
     End Sub
+
+    <Fact>
+    Public Sub ProcessesThatEndWhileListedArePassedOver()
+        ' Short-lived processes keep ending while the program reads the names of those it listed.
+        Dim spawning As Boolean = True
+        Dim spawner As New Threading.Thread(Sub()
+                                                While spawning
+                                                    Process.Start(New ProcessStartInfo("sleep", "0.01") With {.UseShellExecute = False})
+                                                End While
+                                            End Sub)
+        spawner.Start()
+        Try
+            For i As Integer = 1 To 20
+                Assert.False(WinResize.FindProcessNet("NoSuchProgram"))
+                Assert.False(WinResize.KillProcessNet("WaitForRequest"))
+                Assert.Equal(Today, WinResize.GetProcessInfo("NoSuchProgram"))
+            Next
+        Finally
+            spawning = False
+            spawner.Join()
+        End Try
+    End Sub
 End Class

@@ -203,7 +203,7 @@ Friend Module Session
     ' Ends the PC-DMIS stand-in's process, as a test's clean-up.
     Sub ClosePcdmis()
         For Each running As Process In Process.GetProcessesByName("PCDLRN")
-            running.Kill() : running.WaitForExit()
+            running.Kill()
         Next
         WaitUntil(Function() Not HS_OfficeFunctions.DetectPCDMIS())
     End Sub
