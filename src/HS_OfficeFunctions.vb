@@ -327,7 +327,7 @@ Module HS_OfficeFunctions
         ' instance.
         Call KillProcessNet("PCDLRN")
         DEL_OBJECTS()
-        MainPage.ERRORS.Text = Msgs(566)
+        MainPage.ERRORS.Text = LANG(566)
         ' CreateObject blocks until the automation server answers, and the splash screen stays up
         ' for that time.
         APP_PCDMIS = CreateObject("PCDLRN.Application")

@@ -842,7 +842,7 @@ Exit_Here:
             FileStatus = 1
         Else
             FileStatus = 0
-            Msg = filespec & Msgs(56)
+            Msg = filespec & LANG(56)
             MainPage.ERRORS.Text = Msg
         End If
     End Function

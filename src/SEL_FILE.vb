@@ -152,7 +152,7 @@ EventExitSub:
         ' Error 68 is "Device unavailable". The drive box is set back to the drive the folder list
         ' still shows.
         If Err.Number = 68 Then
-            MsgBox(Msgs(551), MsgBoxStyle.OkOnly)
+            MsgBox(LANG(551), MsgBoxStyle.OkOnly)
             DRV_NAME.Drive = VB.Left(DIR_NAME.Path, 2)
         End If
     End Sub
@@ -205,7 +205,7 @@ EventExitSub:
         ' The ".PRG" test matches anywhere in the name, in any case. On an empty or rejected name
         ' the dialog stays open and Result stays 0.
         If InStr(1, SELECTED_FILE, ".PRG", CompareMethod.Text) = 0 Then
-            MainPage.ERRORS.Text = Msgs(564)
+            MainPage.ERRORS.Text = LANG(564)
             Exit Sub
         End If
         Result = 2
@@ -216,7 +216,7 @@ EventExitSub:
         SELECTED_FILE = FILE_LIST.Path & "\" & FILE_LIST.Items(FILE_LIST.SelectedIndex)
         ' A non-PRG entry is reported on the main screen and leaves FILE_NAME unchanged.
         If InStr(1, SELECTED_FILE, ".PRG", CompareMethod.Text) = 0 Then
-            MainPage.ERRORS.Text = Msgs(564)
+            MainPage.ERRORS.Text = LANG(564)
             Exit Sub
         End If
         FILE_NAME.Text = SELECTED_FILE

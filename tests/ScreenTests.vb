@@ -286,7 +286,7 @@ Public Class ScreenTests
                          Dim files As SEL_FILE = CType(f, SEL_FILE)
                          files.FILE_NAME.Text = "\tmp\notes.txt"
                          files.OK_BUTTON.PerformClick()
-                         refused = files.Visible
+                         refused = files.Visible AndAlso m_Page.ERRORS.Text = "Select a part program file (*.PRG)!"
                          files.FILE_NAME.Text = program
                          files.OK_BUTTON.PerformClick()
                      Case TypeOf f Is HS_MeasWKP
