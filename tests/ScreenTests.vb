@@ -260,16 +260,22 @@ Public Class ScreenTests
                  Return True
              End Function)
         MESS_FILE_F = ""
-        OnUi(Sub() m_Page.OptionChk(4).Checked = True, {DialogResult.OK})
+        WhileOperatorClicks(Sub()
+                                XClick(m_Page.OptionImg(4))
+                                WaitUntil(Function() Shown.Count > 0, 10)
+                            End Sub, {DialogResult.OK})
         Assert.Equal(EDM_Languages.LANG(9050), Shown.Single())
         File.WriteAllLines(CellFolder("prg") & "P800_ANY.PRG", {"LABEL|PARAM", "COMMENT||x", "ASSIGN||PAM|""x""", "ASSIGN||COMM|""y""", "LABEL|END_PARAM"})
         Dim a = Exchange(m_Page, {"CMM_END.TXT", "REQUEST=CMM_GO", "JOB=" & (CellFolder("prg") & "P800_ANY.PRG").Replace("/"c, "\"c), "OFFSETS=x"})(0)
         Assert.EndsWith(Path.GetFileName(MESS_FILE_F), a("FILE1"))
+        Dim word As Func(Of Form) = Function() OnForms(Function() Application.OpenForms.Cast(Of Form)().SingleOrDefault(Function(f) f.Text = Path.GetFileName(MESS_FILE_F)))
+        WhileOperatorClicks(Sub()
+                                XClick(m_Page.OptionImg(4))
+                                WaitUntil(Function() word() IsNot Nothing, 10)
+                            End Sub)
         OnUi(Sub()
-                 m_Page.OptionChk(4).Checked = True
-                 Dim word As Form = Application.OpenForms.Cast(Of Form)().Single(Function(f) f.Text = Path.GetFileName(MESS_FILE_F))
-                 Assert.Contains("P800", word.Controls(0).Text)
-                 word.Close()
+                 Assert.Contains("P800", word().Controls(0).Text)
+                 word().Close()
              End Sub)
     End Sub
 

@@ -156,8 +156,8 @@ Friend Module Session
     End Function
 
     ' Runs the operator's clicks on a thread of their own while the forms' thread goes on with the
-    ' program, and returns once they are done.
-    Sub WhileOperatorClicks(clicks As Action)
+    ' program, and returns once they are done. Message boxes get replies, as in OnUi.
+    Sub WhileOperatorClicks(clicks As Action, Optional replies As DialogResult() = Nothing)
         Dim failure As Exception = Nothing
         Dim operatorThread As New Thread(Sub()
                                               Try
@@ -172,7 +172,7 @@ Friend Module Session
                      Application.DoEvents()
                      Thread.Sleep(20)
                  End While
-             End Sub)
+             End Sub, replies)
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
 
