@@ -959,6 +959,8 @@ EXIT_DOC_RESULTS:
 
 		' FormClosing cancels this Close, so the End statement below is what stops the process.
 		Me.Close()
+		' Disposes the message boxes the main form owns too; Mono would finalize them after the fonts.
+		Me.Dispose()
 
 		End
 

@@ -11,7 +11,21 @@ Friend Module ChildProcess
         Select Case args(0)
             Case "exit"
                 CUSTOMER.HOME_X = 33
-                OnUi(Sub() page.ExitMenu.PerformClick())
+                ' The main form runs in an application context, as in the program, so message boxes are
+                ' owned by it. With the Word output chosen and no results file, option 4 shows LANG(9050).
+                OnUi(Sub()
+                         page.BeginInvoke(Sub()
+                                              page.OptionChk(0).Checked = True
+                                              MESS_FILE_F = ""
+                                              page.OptionChk(4).Checked = True
+                                              page.ExitMenu.PerformClick()
+                                          End Sub)
+                         Application.Run(New ApplicationContext(page))
+                     End Sub, {DialogResult.OK}, Function(f)
+                                                     CType(f, STARTUP_DLG).Enable_WORD.Checked = True
+                                                     CType(f, STARTUP_DLG).OKButton.PerformClick()
+                                                     Return True
+                                                 End Function)
             Case "hasp"
                 RegisterWindow("#32770", "HASP Protection System")
                 Thread.Sleep(Timeout.Infinite)
@@ -29,8 +43,8 @@ Public Class ChildProcessTests
 
     ' Starts the program (with MONO_IOMAP from this process), presses Enter on each message box
     ' titled DORLALIN (DORLALIN.Tests in the tests' own process) until it goes, and returns how
-    ' many boxes it answered before the process ended.
-    Private Shared Function AnswerUntilEnd(program As String, arguments As String) As Integer
+    ' many boxes it answered before the process ended, and its exit code in exitCode.
+    Private Shared Function AnswerUntilEnd(program As String, arguments As String, Optional ByRef exitCode As Integer = 0) As Integer
         Dim child As Process = Process.Start(New ProcessStartInfo("mono", program & " " & arguments) With {.UseShellExecute = False, .WorkingDirectory = ROOT_DIR})
         Dim answered As New HashSet(Of String)
         Dim giveUp As Date = Now.AddSeconds(90)
@@ -47,6 +61,7 @@ Public Class ChildProcessTests
         Dim ended As Boolean = child.HasExited
         If Not ended Then child.Kill()
         Assert.True(ended)
+        exitCode = child.ExitCode
         Return answered.Count
     End Function
 
@@ -62,8 +77,10 @@ Public Class ChildProcessTests
         BeforeLicenceCheck()
         Dim config As String = ROOT_DIR & "Customer/CMM.CFG"
         Dim saved As String = File.ReadAllText(config)
+        Dim exitCode As Integer = -1
         Try
-            AnswerUntilEnd(ROOT_DIR & "DORLALIN.Tests.exe", "exit")
+            AnswerUntilEnd(ROOT_DIR & "DORLALIN.Tests.exe", "exit", exitCode)
+            Assert.Equal(0, exitCode)
             Assert.Equal("33", HS_OfficeFunctions.GetValueFromFile("HOME", "X_VAL", config))
         Finally
             File.WriteAllText(config, saved)
