@@ -134,6 +134,7 @@ Module HS_GLOBAL
         If Result = -2 Then
             Console.WriteLine("Hasp DLL not found in current folder") 'linia
             MsgBox(EDM_Languages.LANG(2662) & " " & HS_PCDMIS.ROOT_DIR, MsgBoxStyle.Critical, "DORLALIN")
+            MainPage.Dispose() ' with the message boxes it owns, as in EndThisApp
             End
         ElseIf Result = -1 Then
             Console.WriteLine("Hasp Key is not connected.") 'linia

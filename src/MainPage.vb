@@ -209,6 +209,7 @@ Partial Friend Class MainPage
 
 			FileClose(7)
 			Me.Close()
+			Me.Dispose()
 			End
 
 		End If

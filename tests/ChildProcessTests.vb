@@ -68,8 +68,11 @@ Public Class ChildProcessTests
     <Fact>
     Public Sub StartEndsAtTheLicenceCheckAfterTheRestartLimitIsSet()
         BeforeLicenceCheck()
-        Assert.Equal(1, AnswerUntilEnd(ROOT_DIR & "DORLALIN.exe", ""))
-        Assert.Equal(2, AnswerUntilEnd(ROOT_DIR & "DORLALIN.exe", "7000 -f n"))
+        Dim exitCode As Integer = -1
+        Assert.Equal(1, AnswerUntilEnd(ROOT_DIR & "DORLALIN.exe", "", exitCode))
+        Assert.Equal(0, exitCode)
+        Assert.Equal(2, AnswerUntilEnd(ROOT_DIR & "DORLALIN.exe", "7000 -f n", exitCode))
+        Assert.Equal(0, exitCode)
     End Sub
 
     <Fact>
