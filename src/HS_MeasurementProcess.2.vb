@@ -50,7 +50,7 @@ Partial Module HS_MeasurementProcess
                     ' The trailing underscore keeps the serial apart from the index suffix when
                     ' sheet names are prefix-matched below.
                     SeqNameL = PAGE_NAME & "_" & PALLET_SN(I) & "_"
-                Else : SeqNameL = PAGE_NAME & "_" & PALLET_SN(I)
+                Else : SeqNameL = PAGE_NAME & "_"
                 End If
 
                 For L = 1 To REZULTATE.Worksheets.Count
@@ -198,12 +198,13 @@ Partial Module HS_MeasurementProcess
                         ' A dimension with an empty ID gets no header block, and its axis row is
                         ' written on the current row without advancing.
                         If PCD_CMD.DimensionCommand.ID <> "" Then
-                            If (MeasType = "WKP") Or (MeasType = "ELE") Then
+                            If (MeasType = "WKP") Or (MeasType = "ELE") Or (MeasType = "QUA") Then
                                 If (SEQ_NAME = "EDM") Then
                                     If (CMM_RESPONSE.POSITION = "ALL") Then
-                                        ' With POSITION "ALL", each location's rows go to sheet K.
-                                        ' Otherwise everything is written to the first sheet.
-                                        PAGINA_NOUA = REZULTATE.Worksheets(K)
+                                        ' With POSITION "ALL", each location's rows go to location
+                                        ' K's sheet. Otherwise everything is written to the first
+                                        ' sheet.
+                                        PAGINA_NOUA = REZULTATE.Worksheets(LocationSheet(K))
                                     Else
                                         PAGINA_NOUA = REZULTATE.Worksheets(1)
                                     End If
@@ -218,7 +219,7 @@ Partial Module HS_MeasurementProcess
                                     ' PartOffNo of zero makes Mod throw.
                                     Y = (K - 1) Mod PartOffNo
                                     If (Y = 0) Then
-                                        PAGINA_NOUA = REZULTATE.Worksheets(K)
+                                        PAGINA_NOUA = REZULTATE.Worksheets(LocationSheet(K))
                                         PageSetuPC = PAGINA_NOUA.PageSetup
                                         PAGINA_NOUA.Activate()
                                         Y = 1
@@ -463,10 +464,11 @@ LOOP_J:
             For Y = 1 To maxI
                 S = Lin_Ptr + 1
                 For L = 1 To PartOffNo
-                    I = ((Y - 1) * 6 * PartOffNo + 1 - 1)
-                    If Obj_Messung.VALX <> 999 Then
+                    ' The offset's six values in the data file as RunPartProgramOffsets read it.
+                    I = ((Y - 1) * 6 * PartOffNo + (L - 1) * 6)
+                    If CDbl(CWords(I)) <> 999 Then
 
-                        PAGINA_NOUA = REZULTATE.Worksheets(Y)
+                        PAGINA_NOUA = REZULTATE.Worksheets(If(CMM_RESPONSE.POSITION = "ALL", LocationSheet(Y), Y))
                         PageSetuPC = PAGINA_NOUA.PageSetup
                         PAGINA_NOUA.Activate()
 
@@ -500,12 +502,12 @@ LOOP_J:
                             PAGINA_NOUA.Cells(S, X).NumberFormat = DEC_FORMAT
                         Next
 
-                        PAGINA_NOUA.Cells(S, 2) = Obj_Messung.VALX
-                        PAGINA_NOUA.Cells(S, 3) = Obj_Messung.VALY
-                        PAGINA_NOUA.Cells(S, 4) = Obj_Messung.VALZ
-                        PAGINA_NOUA.Cells(S, 5) = Obj_Messung.VALA
-                        PAGINA_NOUA.Cells(S, 6) = Obj_Messung.VALB
-                        PAGINA_NOUA.Cells(S, 7) = Obj_Messung.VALC
+                        PAGINA_NOUA.Cells(S, 2) = CDbl(CWords(I))
+                        PAGINA_NOUA.Cells(S, 3) = CDbl(CWords(I + 1))
+                        PAGINA_NOUA.Cells(S, 4) = CDbl(CWords(I + 2))
+                        PAGINA_NOUA.Cells(S, 5) = CDbl(CWords(I + 3))
+                        PAGINA_NOUA.Cells(S, 6) = CDbl(CWords(I + 4))
+                        PAGINA_NOUA.Cells(S, 7) = CDbl(CWords(I + 5))
                         S = S + 1
 
                     End If
@@ -532,8 +534,7 @@ LOOP_J:
                         PAGINA_NOUA = REZULTATE.Sheets(L)
                         If InStr(1, PAGINA_NOUA.Name, SeqNameL) = 1 Then
                             ' Unlike the build loop, there is no +1 here, so this is the index of
-                            ' the existing sheet. L must still hold the matched sheet's position
-                            ' when the loop exits, because the copy below uses it.
+                            ' the existing sheet.
                             IDX_OFFS = CInt(Right(PAGINA_NOUA.Name, Len(PAGINA_NOUA.Name) - Len(SeqNameL)))
                             Exit For
                         End If
@@ -547,7 +548,7 @@ LOOP_J:
                     ' The old file is removed first so SaveAs does not stop on an existing file.
                     If chk_if_exists(SeqNameL) Then DeleteFile(SeqNameL)
                     Exc_Workbook1 = AppEXCEL.Workbooks.Add() ' SHEET FOR PART 1
-                    CH_Page = REZULTATE.Worksheets(L)
+                    CH_Page = REZULTATE.Worksheets(LocationSheet(I))
                     CH_Page.Copy(Exc_Workbook1.Sheets(1))
 
                     ' Only the last sheet of the new workbook is checked. The default sheet from
@@ -581,5 +582,15 @@ LOOP_J:
 
         PageSetuPC = Nothing
     End Sub 'EDMOutputXlsSheets
+
+    ''' <summary>
+    ''' The sheet of a pallet location. Sheets are added for occupied locations only, in location
+    ''' order, so of locations 1 and 3, location 3 has sheet 2.
+    ''' </summary>
+    Private Function LocationSheet(ByVal Location As Short) As Short
+        For L As Short = 1 To Location
+            If WKP_LOC(L) > 0 Then LocationSheet += 1
+        Next
+    End Function
 
 End Module

@@ -302,7 +302,6 @@ Execution_Completed:
             ' False.
             Call InsertParameters(True)
             PCD_CMDS.MarkAll(True)
-            PCD_PART.EXECUTE()
             MainPage.ERRORS.Text = "Execution in progress..."
             PCD_CMDS.MarkAll(True)
             PCD_PART.ExecuteDialogVisible = True

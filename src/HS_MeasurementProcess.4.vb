@@ -168,10 +168,10 @@ GET_OUT:
                 TEMP2 = FloatNom + Abs(FloatPtol) * 3 / 4
                 TEMP1 = FloatNom - Abs(FloatMtol) * 3 / 4
                 If CalValue > INTO Then FLAG_CODE = 3
-                If CalValue < INTO And CalValue >= TEMP2 Then FLAG_CODE = 2
+                If CalValue <= INTO And CalValue >= TEMP2 Then FLAG_CODE = 2
                 If CalValue < TEMP2 And CalValue >= FloatNom Then FLAG_CODE = 1
                 If CalValue < OUTOF Then FLAG_CODE = -3
-                If CalValue > OUTOF And CalValue <= TEMP1 Then FLAG_CODE = -2
+                If CalValue >= OUTOF And CalValue <= TEMP1 Then FLAG_CODE = -2
                 ' The tests run in order and a later match overrides an earlier one, so a value
                 ' exactly at nominal gets -1, not 1.
                 If CalValue > TEMP1 And CalValue <= FloatNom Then FLAG_CODE = -1
@@ -238,9 +238,9 @@ Next_I:
             End If
 
         Loop
-        PDIWkp = False
         For CNT = 1 To PalletLocationsNo
             If WKP_LOC(CNT) > 0 Then
+                PDIWkp = False
                 ' This is the first flag index of position CNT. With 4 cuts, position 3 covers
                 ' flags 9 to 12.
                 PartID = ((CNT - 1) * EACH_CUT(CNT)) + 1
@@ -278,8 +278,9 @@ Next_I:
 
 
                         Else
-                            ' For other measurement types, the first out-of-tolerance flag stops
-                            ' the check without setting PARTCHK.
+                            ' For other measurement types, the first out-of-tolerance flag marks
+                            ' this position as an error and stops the check.
+                            CMM_RESPONSE.PARTCHK(CNT) = "CMM_PART_ERR"
                             Msg = LANG(2104)
                             DISPLAY_MSG((Msg))
                             MainPage.MESS(0).Text = Msg
@@ -288,15 +289,15 @@ Next_I:
                         End If
                     End If
                     ' This test runs after every flag. The first rejected flag marks this position
-                    ' as an error and leaves the whole routine, so later positions get no PARTCHK
-                    ' value. Until then, each passing flag sets CMM_PART_OK again.
+                    ' as an error and ends its check; the next position is checked on its own
+                    ' flags. Until then, each passing flag sets CMM_PART_OK again.
                     If PDIWkp = True Then
                         CMM_RESPONSE.PARTCHK(CNT) = "CMM_PART_ERR"
                         Msg = LANG(2104)
                         DISPLAY_MSG((Msg))
                         MainPage.MESS(0).Text = Msg
                         MainPage.MESS(1).Text = ""
-                        GoTo GET_OUT
+                        Exit For
                     Else
                         CMM_RESPONSE.PARTCHK(CNT) = "CMM_PART_OK"
                         Msg = LANG(2105)

@@ -70,10 +70,10 @@ Partial Module HS_MeasurementProcess
                 ' Tests run in this order and a later match overwrites an earlier one, so a value
                 ' equal to NOMIN ends at -1, not 1. FLG is not reset per feature.
                 If (mVAL > THS) Then FLG = 3
-                If (mVAL < THS And mVAL >= ITOL) Then FLG = 2
+                If (mVAL <= THS And mVAL >= ITOL) Then FLG = 2
                 If (mVAL < ITOL And mVAL >= NOMIN) Then FLG = 1
                 If (mVAL < RW) Then FLG = -3
-                If (mVAL > RW And mVAL <= iWKP) Then FLG = -2
+                If (mVAL >= RW And mVAL <= iWKP) Then FLG = -2
                 If (mVAL > iWKP And mVAL <= NOMIN) Then FLG = -1
 
                 ' A negative PTOL flips the band's sign. With PTOL zero the band is stored
@@ -139,10 +139,12 @@ L111:
         For B = 1 To PalletLocationsNo
             If (WKP_LOC(B)) > 0 Then
                 Text_Msg = ""
+                p = False
                 For I = FlgNo To FlgNo + EACH_CUT(B) - 1
                     If (CDbl(FLAG.FLG_VAL(I).FLG) = -3 Or CDbl(FLAG.FLG_VAL(I).FLG) = 3) Then
-                        ' For other measurement types, the first band of -3 or 3 leaves the method
-                        ' at once. Positions after it keep their earlier PARTCHK.
+                        ' For other measurement types, the first band of -3 or 3 marks its position
+                        ' as an error and leaves the method at once. Positions after it keep their
+                        ' earlier PARTCHK.
                         If (MeasType = "WKP" Or MeasType = "QUA") Then
                             If (ActPosNo > 1) Then
                                 PRINT_MSG(LANG(2106) & ": " & Str(B) & "   S/N: " & PALLET_SN(B) & " : " & LANG(2104))
@@ -153,10 +155,10 @@ L111:
                                 PRINT_MSG("")
                                 MainPage.DISP_DATA.Text = MainPage.DISP_DATA.Text & LANG(2104) & vbCrLf & vbCrLf
                             End If
-                            ' Once set, p stays True for every later flag and position in this
-                            ' call.
+                            ' Once set, p stays True for every later flag of this position.
                             p = True
                         Else
+                            CMM_RESPONSE.PARTCHK(B) = "CMM_PART_ERR"
                             Msg = LANG(2104)
                             DISPLAY_MSG(Msg)
                             MainPage.MESS(0).Text = Msg
@@ -181,8 +183,8 @@ L111:
                         End If
                     End If
                 Next I
+                FlgNo = I
             End If
-            FlgNo = I
         Next B
 
         Select Case SEQ_NAME
@@ -198,8 +200,8 @@ MEAS_UPDATE:
 
     End Sub
     ''' <summary>
-    ''' Returns False if any position is rejected. A position whose flags are all 1, -1, 2 or -2
-    ''' ends as 9217 and is marked OK.
+    ''' Returns False if any position is rejected or the check fails. A position whose flags are
+    ''' all 1, -1, 2 or -2 ends as 9217 and is marked OK.
     ''' </summary>
     Public Function CHK_PART_STATUS() As Boolean
 
@@ -287,7 +289,7 @@ MEAS_UPDATE:
                             DISPLAY_MSG(ERR_MSG)
                             PalletNo = FormatNumber(PalletIdx, 0, TriState.True, TriState.False, TriState.False).PadLeft(3)
                             ' PALLET_SN must be numeric here. Otherwise FormatNumber throws, and
-                            ' the catch ends the loop for the remaining positions.
+                            ' the catch ends the loop for the remaining positions and returns False.
                             STR_FLG = FormatNumber(PALLET_SN(PalletIdx), 0, TriState.True, TriState.False, TriState.False).PadLeft(3)
                             ERR_MSG = LANG(2108) & ": " & PalletNo & "   S/N: " & STR_FLG & "   " & ERR_MSG
                             PRINT_MSG((ERR_MSG))
@@ -300,6 +302,7 @@ MEAS_UPDATE:
 
 
         Catch ex As Exception
+            CHK_PART_STATUS = False
             Dim stackTrace = New StackTrace(ex, True)
             clsTopMostMessageBox.Show("Check Part Status", ex.Message & vbCrLf & "Error in CHK_PART_STATUS - Line number: " & stackTrace.GetFrame(0).GetFileLineNumber().ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

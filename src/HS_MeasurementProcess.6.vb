@@ -156,11 +156,11 @@ Partial Module HS_MeasurementProcess
 							PartOffNo = PartOffNo / PalletLocationsNo
 							For I = 1 To PalletLocationsNo
 								'Check if a position has been measured or not
-								k = (I - 1) * 6 * PartOffNo + 1
+								k = (I - 1) * 6 * PartOffNo
 								Console.WriteLine("K= " & CStr(k) & "   WORDS(K) = " & CWords(k))
 
-								' A value of 999.0 marks a slot that was not measured. Only slots
-								' set to 1 here are printed and written later.
+								' A value of 999.0 in the slot's first X field marks a slot that was
+								' not measured. Only slots set to 1 here are printed and written later.
 								If CDbl(CWords(k)) = 999.0# Then
 									WKP_LOC(I) = 0
 								Else
@@ -391,6 +391,8 @@ Partial Module HS_MeasurementProcess
 								RenameFile(MY_CMM_OFF, OffsetsFile)
 							Else
 								MsgBox("The file " & MY_CMM_OFF & " doesn't exist!")
+								RunPartProgramOffsets = False
+								CMM_RESPONSE.MESSAGE = "The file " & MY_CMM_OFF & " doesn't exist!"
 							End If
 
 						End If
@@ -450,6 +452,7 @@ Partial Module HS_MeasurementProcess
 			End If
 
 		Catch ex As Exception
+			RunPartProgramOffsets = False
 			Dim st As New StackTrace(ex, True)
 			' Frame 0 is where the exception was thrown. The line number reads 0 when no debug
 			' symbols are available.

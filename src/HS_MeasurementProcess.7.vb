@@ -14,7 +14,8 @@ Partial Module HS_MeasurementProcess
     ''' <summary>
     ''' Runs the quality part program in PC-DMIS, reads the result files, sets which pallet
     ''' locations hold parts, loads the flag values and optionally writes the Excel chart. It
-    ''' returns False when PC-DMIS is not found, execution fails or a result file is missing.
+    ''' returns False when PC-DMIS is not found, execution fails, a result file is missing or the
+    ''' evaluation throws.
     ''' </summary>
     Public Function RunPartProgramQuality() As Boolean
         Dim PART_PROGRAM_FULL, FILE_NAME As String
@@ -328,6 +329,7 @@ QuitPcdmis:
             ' End Stopwatch function
 
         Catch e As Exception
+            RunPartProgramQuality = False
             Dim st As StackTrace = New StackTrace(e, True)
             ' File line numbers are only available when debug symbols are deployed. Otherwise 0 is
             ' shown.

@@ -476,7 +476,7 @@ Module HS_OfficeFunctions
             EndTickCount = -1
         Else
             ' Example: tick 1000 with a 3000 ms timeout ends at 4000. A timeout of 0 or less gives
-            ' -1, which the check in the loop reads as "never time out".
+            ' -1 and never times out.
             EndTickCount = ReferenceTickCount + TimeOutMilliseconds
         End If
 
@@ -492,8 +492,8 @@ Module HS_OfficeFunctions
             ' wait for the specified interval
             Sleep(TestIntervalMilliseconds)
 
-            ' now test for timeout
-            If EndTickCount > 0 Then
+            ' now test for timeout; the tick count is negative after about 24.8 days of uptime
+            If TimeOutMilliseconds > 0 Then
                 ' we have a valid TimeoutMilliseconds value, so test
                 ' whether we've exceeded it.
                 Dim NewTickCount As Integer

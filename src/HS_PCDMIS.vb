@@ -432,8 +432,8 @@ Continue_here:
         End If
     End Function
     ''' <summary>
-    ''' Returns the file of the first load-probe command in PCD_CMDS. The value is read in Finally,
-    ''' from whatever PCD_CMD holds when the loop ends.
+    ''' Returns the file of the first load-probe command in PCD_CMDS, or an empty name when there
+    ''' is none. The value is read in Finally, from whatever PCD_CMD holds when the loop ends.
     ''' </summary>
     Public Function GetProbeFileName() As String
         Try
@@ -448,7 +448,7 @@ Continue_here:
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            GetProbeFileName = PCD_CMD.LoadProbeCommand.filename
+            If PCD_CMD IsNot Nothing AndAlso PCD_CMD.IsLoadProbe Then GetProbeFileName = PCD_CMD.LoadProbeCommand.filename
         End Try
     End Function
     ''' <summary>
@@ -464,7 +464,7 @@ Continue_here:
             PCD_CMD.ReDraw()
             InsertProbeFile = True
         Catch ex As Exception
-            Msg = ex.Message & "  " & ex.InnerException.ToString
+            Msg = ex.Message & "  " & ex.InnerException?.ToString
             MsgBox(Msg)
             PrintLine(9, Msg)
         Finally

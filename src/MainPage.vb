@@ -1015,7 +1015,8 @@ EXIT_DOC_RESULTS:
 
 				Dim RetVal As Boolean
 				RetVal = WinResize.FindProcessNet("PCDLRN")
-				If RetVal = False Then Call LoadPCDMIS()
+				' A PC-DMIS already running is attached to when this program holds no application.
+				If RetVal = False Or HS_PCDMIS.APP_PCDMIS Is Nothing Then Call LoadPCDMIS()
 
 				HS_PCDMIS.PCDMIS_Folder = HS_PCDMIS.APP_PCDMIS.Path
 		End Select

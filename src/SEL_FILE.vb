@@ -186,12 +186,14 @@ EventExitSub:
     Private Sub SEL_FILE_FormClosing(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
-        ' Closing is refused only when the reason is None. Every other reason lets the form close.
+        ' Closing is refused only when the reason is None. Every other reason lets the form close,
+        ' and a close without OK or Cancel, such as from the title bar, counts as Cancel.
         Select Case UnloadMode
             Case System.Windows.Forms.CloseReason.None
                 Cancel = True
             Case Else
                 Cancel = False
+                If Result = 0 Then Result = 1
         End Select
         eventArgs.Cancel = Cancel
     End Sub

@@ -22,7 +22,7 @@ Public Class Show_PCDMISversion
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         ' The folder always gets a trailing backslash. OK is enabled only after a successful ID
-        ' read, so VERSION holds that read or "NONE" from a later failed one.
+        ' read of the selected row, so VERSION holds that read or "NONE" from a later failed one.
         My.Settings.PCD_Folder = GetAbsolutePath(SelectedVersion.Text) & "\"
         CUSTOMER.FOLDER = My.Settings.PCD_Folder
         My.Settings.PCD_Version = CUSTOMER.VERSION
@@ -48,8 +48,10 @@ Public Class Show_PCDMISversion
         ' SubItems(2) is the Path column.
         SelectedVersion.Text = lstPrograms.Items(SelIdx).SubItems(2).Text
         VersionID.Text = ""
-        ' The toggle handler returns on Unchecked, so this reset starts no read.
+        ' The toggle handler returns on Unchecked, so this reset starts no read. OK waits for the
+        ' version of this row to be read.
         GetPCD_Version.Checked = False
+        OK_Button.Enabled = False
 
     End Sub
 

@@ -106,7 +106,9 @@ Public Class clsSpecialFolder
 
             'get spec folder Name
             lRet = SHGetSpecialFolderPath(IntPtr.Zero, szPath, cID, False)
+            ' A folder the shell cannot give, such as a virtual one, is an empty string.
             If lRet = 0 Then
+                Exit Function
             End If
             GetSpecialFolderLocation = szPath.ToString()
         Catch ex As Exception

@@ -32,9 +32,9 @@ Module modLenB
         If Obj Is Nothing Then
             Return 0
         End If
+        ' A String passed as Object is counted in bytes, as the String overload counts it.
+        If TypeOf Obj Is String Then Return LenB(CStr(Obj))
         Try
-            ' A String passed as Object goes through Len and gives its character count, so "abc"
-            ' gives 3 here.
             Return Len(Obj) 'Len performs implicit conversion
         Catch ex As Exception
             Try

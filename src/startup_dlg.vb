@@ -56,6 +56,10 @@ Partial Public Class STARTUP_DLG
         EXDIR = Trim(My.MySettings.Default.DataExchangeFolder)
         EDMDIR = Trim(My.MySettings.Default.OffsetsFolder)
         PDFDIR = Trim(My.MySettings.Default.ReportsFolder)
+        ' A folder typed without its closing backslash gets one, in the settings too.
+        If Microsoft.VisualBasic.Right(EXDIR, 1) <> "\" Then EXDIR = EXDIR & "\" : My.MySettings.Default.DataExchangeFolder = EXDIR
+        If Microsoft.VisualBasic.Right(EDMDIR, 1) <> "\" Then EDMDIR = EDMDIR & "\" : My.MySettings.Default.OffsetsFolder = EDMDIR
+        If Microsoft.VisualBasic.Right(PDFDIR, 1) <> "\" Then PDFDIR = PDFDIR & "\" : My.MySettings.Default.ReportsFolder = PDFDIR
         ChuckPartProgram1 = SELChuckPRG1.Text
         ChuckPartProgram2 = SELChuckPRG2.Text
         My.Computer.Registry.SetValue(keyOptions, "PCD_LastStatus", PCDMIS_activ)
@@ -63,9 +67,9 @@ Partial Public Class STARTUP_DLG
         My.Computer.Registry.SetValue(keyOptions, "ExchangeFolder", EXDIR)
         My.Computer.Registry.SetValue(keyOptions, "EDMPath", ROOT_DIR)
         My.Computer.Registry.SetValue(keyOptions, "PDFDirectory", PDFDIR)
-        ' These names are joined with no separator, so each folder must end in a backslash.
-        ' SetYourFolder adds one, but text typed into a box is used as is. Example: "D:\EX\" &
-        ' "CMM_CMD.TXT" gives "D:\EX\CMM_CMD.TXT".
+        ' These names are joined with no separator, so each folder ends in a backslash, added
+        ' above to text typed into a box. Example: "D:\EX\" & "CMM_CMD.TXT" gives
+        ' "D:\EX\CMM_CMD.TXT".
         MY_CMM_CMD = EXDIR & "MY_CMM_CMD.TXT"
         MY_CMM_OFF = EDMDIR & "MY_CMM_OFF.TXT"
         MY_CMM_OUT = ROOT_DIR & "TEMP\MY_CMM_OUT.TXT"

@@ -23,7 +23,7 @@ Public Class ExcelTests
         PalletLocationsNo = 1 : PartOffNo = 1 : CMM_RESPONSE.POSITION = "1"
         ReDim WKP_LOC(50) : WKP_LOC(0) = 1 : WKP_LOC(1) = 1
         ReDim PALLET_SN(1)
-        Obj_Messung.VALX = 0.012 : Obj_Messung.VALY = -0.005 : Obj_Messung.VALZ = 0 : Obj_Messung.VALA = 0 : Obj_Messung.VALB = 0 : Obj_Messung.VALC = 0.25
+        CWords = {"0.012", "-0.005", "0", "0", "0", "0.25"}
         HS_MeasurementProcess.EXCEL_GEN(ReportFile)
         PCD_PART.Close()
     End Sub

@@ -1,4 +1,5 @@
 Imports System.Threading
+Imports ClosedXML.Excel
 Imports DORLALIN
 Imports DORLALIN.HS_PCDMIS
 
@@ -26,6 +27,13 @@ Public Class LoopTests
 
     Private Function Exchange(ParamArray requests As String()()) As List(Of Dictionary(Of String, String))
         Return Session.Exchange(m_Page, requests)
+    End Function
+
+    ' The sheets of a report the answer names, each as its used cells' text by address.
+    Private Shared Function Workbook(answered As String) As Dictionary(Of String, Dictionary(Of String, String))
+        Using book As New XLWorkbook(New MemoryStream(File.ReadAllBytes(CellFolder("rep") & Path.GetFileName(answered))))
+            Return book.Worksheets.ToDictionary(Function(sheet) sheet.Name, Function(sheet) sheet.CellsUsed().ToDictionary(Function(c) c.Address.ToStringRelative(), Function(c) c.GetString()))
+        End Using
     End Function
 
     <Fact>
@@ -71,6 +79,19 @@ Public Class LoopTests
         Assert.Equal(250.002, CUSTOMER.CMMX)
         Assert.Contains("LOADPROBE||PROBE_A", File.ReadAllLines(ROOT_DIR & "STANDARD/CMM_UPDATE.PRG"))
         Assert.Contains("ASSIGN||HOLDER| " & ActiveHolder, File.ReadAllLines(ROOT_DIR & "STANDARD/GET_REFSYS_DATA.PRG"))
+        ' A program that loads no probe, and a sphere program without its probe command.
+        a = Exchange({"CMM_END.TXT", "REQUEST=CMM_GO", "JOB=" & Job("P410_ALN.PRG", "COMMENT||no probe"), "OFFSETS=x"})(0)
+        Assert.Equal("CMM_PRG_OK", a("RESULT"))
+        Dim update As String = ROOT_DIR & "STANDARD/CMM_UPDATE.PRG"
+        Dim saved As String() = File.ReadAllLines(update)
+        Try
+            File.WriteAllLines(update, saved.Where(Function(l) Not l.Contains("PROBE")))
+            a = Session.Exchange(m_Page, {DialogResult.OK}, {"CMM_END.TXT", "REQUEST=CMM_GO", "JOB=" & Job("P420_ALN.PRG", "LOADPROBE||PROBE_A"), "OFFSETS=x"})(0)
+        Finally
+            File.WriteAllLines(update, saved)
+        End Try
+        Assert.Equal("CMM_PRG_OK", a("RESULT"))
+        Assert.Single(Shown)
     End Sub
 
     <Fact>
@@ -97,25 +118,31 @@ Public Class LoopTests
     Public Sub WorkpieceJobOnAllPositionsLeavesOutAnUnmeasuredOne()
         Dim target As String = CellFolder("off") & "OFF_WKP.TXT"
         Dim a = Exchange({"CMM_END.TXT", "REQUEST=CMM_GO", "OFFSETS=" & target.Replace("/"c, "\"c),
-                          "JOB=" & Job("P200_WKP.PRG", "LABEL|PROCESS", "LABEL|EDM_1", "DIM||1002|P1||10|0.02|0.02|10.005", "LABEL|EDM_2", "DIM||1002|P2||10|0.02|0.02|10.01",
-                                       "LABEL|EDM_3", "DIM||1002|P3||10|0.02|0.02|9.99", "LABEL|EDM_END",
-                                       "FILE||{PAM}\TEMP\DATA_MEAS.DAT|0.005\n0\n0\n0\n0\n0\n999\n999\n999\n999\n999\n999\n-0.01\n0\n0\n0\n0\n0\n")})(0)
+                          "JOB=" & Job("P200_WKP.PRG", "LABEL|PROCESS", "LABEL|EDM_1", "DIM|D1|1002|P1||10|0.02|0.02|10.005", "LABEL|EDM_2", "DIM|D2|1002|P2||10|0.02|0.02|10.01",
+                                       "LABEL|EDM_3", "DIM|D3|1002|P3||10|0.02|0.02|9.99", "LABEL|EDM_END",
+                                       "FILE||{PAM}\TEMP\DATA_MEAS.DAT|0.005\n0\n0\n0\n0\n0\n999\n0\n0\n0\n0\n0\n-0.01\n0\n0\n0\n0\n0\n")})(0)
         Assert.Equal({"CMM_PRG_OK", "CMM_PART_OK", "CMM_PART_OK"}, {a("RESULT"), a("PARTCHECK"), a("PARTCHECK3")})
         Assert.False(a.ContainsKey("PARTCHECK2"))
         Dim sections = File.ReadAllLines(target).Where(Function(l) l.StartsWith("[")).ToArray()
         Assert.Equal({"[OFFSETS]", "[OFFSETS3]"}, sections)
+        ' Each measured slot's sheet holds its own dimensions and offsets.
+        Dim report = Workbook(a("FILE2"))
+        Assert.Equal({"OFFSETS_1_1", "OFFSETS_3_1"}, report.Keys.ToArray())
+        Assert.Equal({"P1", "0.005"}, {report("OFFSETS_1_1")("C16"), report("OFFSETS_1_1")("B23")})
+        Assert.Equal({"P3", "-0.01"}, {report("OFFSETS_3_1")("C16"), report("OFFSETS_3_1")("B23")})
     End Sub
 
     <Fact>
     Public Sub QualityJobFromDimensionsGivesEachPositionItsStatus()
         Dim a = Exchange({"CMM_END.TXT", "REQUEST=CMM_GO", "OFFSETS=x",
-                          "JOB=" & Job("P300_QUA.PRG", "LABEL|PROCESS", "LABEL|WKP_1", "DIM||1005|H1||8|0.02|0.02|8.004", "LABEL|WKP_2", "DIM||1005|H2||8|0.02|0.02|8.03",
-                                       "LABEL|WKP_3", "DIM||1005|H3||8|0.02|0.02|7.97", "LABEL|WKP_END",
+                          "JOB=" & Job("P300_QUA.PRG", "LABEL|PROCESS", "LABEL|WKP_1", "DIM|D1|1005|H1||8|0.02|0.02|8.004", "LABEL|WKP_2", "DIM|D2|1005|H2||8|0.02|0.02|8.03",
+                                       "LABEL|WKP_3", "DIM|D3|1005|H3||8|0.02|0.02|7.97", "LABEL|WKP_END",
                                        "FILE||{PAM}\TEMP\DATA_MEAS.DAT|1\n1\n0\n0\n0\n0\n2\n2\n0\n0\n0\n0\n3\n3\n0\n0\n0\n0\n")})(0)
         Assert.Equal({"CMM_PRG_OK", "CMM_PART_OK", "CMM_PART_RWK", "CMM_PART_ERR"}, {a("RESULT"), a("PARTCHECK"), a("PARTCHECK2"), a("PARTCHECK3")})
         Assert.Matches("P300_Q_.*\.XLS$", a("FILE2"))
+        ' Each serial's workbook holds its own position's dimensions.
         For Each serial As String In {"1", "2", "3"}
-            Assert.True(File.Exists(CellFolder("rep") & serial & ".XLS"), serial)
+            Assert.Equal("H" & serial, Workbook(serial & ".XLS")("QUALITY_" & serial & "_1")("C16"))
         Next
         OnUi(Sub() Assert.True(m_Page.PartStatusImg.Visible))
     End Sub
@@ -128,6 +155,10 @@ Public Class LoopTests
                                        "FILE||{PAM}\TEMP\PALLET_FILE.DAT|[PALLET]\nPALLETPOSITION=2\n",
                                        "FILE||{PAM}\TEMP\REPORT_FILE.DAT|1,8,8.004,0.02,0.02,0.004,0\n2,8,7.95,0.02,0.02,-0.05,-0.03\n")})(0)
         Assert.Equal({"CMM_PRG_OK", "CMM_PART_OK", "CMM_PART_ERR"}, {a("RESULT"), a("PARTCHECK"), a("PARTCHECK2")})
+        ' A pallet file that gives no number fails the evaluation.
+        a = Session.Exchange(m_Page, {DialogResult.OK}, {"CMM_END.TXT", "REQUEST=CMM_GO", "OFFSETS=x",
+                          "JOB=" & Job("P320_QUA.PRG", "FILE||{PAM}\TEMP\DATA_MEAS.DAT|1\n1\n0\n0\n0\n0\n", "FILE||{PAM}\TEMP\PALLET_FILE.DAT|[PALLET]\nPALLETPOSITION=two\n")})(0)
+        Assert.Equal("CMM_PRG_ERR", a("RESULT"))
     End Sub
 
     <Fact>
@@ -140,11 +171,22 @@ Public Class LoopTests
     End Sub
 
     <Fact>
-    Public Sub JobWithoutDataOrWithoutPcdmisAnswersError()
+    Public Sub JobWithoutUsableDataOrWithoutPcdmisAnswersError()
         Dim program As String = Job("P600_ELE.PRG", "LABEL|PROCESS", "LABEL|EDM_1", "LABEL|EDM_END")
         Dim a = Exchange({"CMM_END.TXT", "REQUEST=CMM_GO", "JOB=" & program, "OFFSETS=x"})(0)
         Assert.Equal("CMM_PRG_ERR", a("RESULT"))
         Assert.StartsWith(EDM_Languages.LANG(2116), a("MESSAGE"))
+        ' Data that is no number, and data of unmeasured cuts only, which give no offsets (here
+        ' without the Excel report).
+        Dim cut As String() = {"LABEL|PROCESS", "LABEL|EDM_1", "DIM||1002|C1||10|0.02|0.02|10.01", "LABEL|EDM_END"}
+        a = Session.Exchange(m_Page, {DialogResult.OK}, {"CMM_END.TXT", "REQUEST=CMM_GO", "OFFSETS=x",
+                     "JOB=" & Job("P610_ELE.PRG", cut.Concat({"FILE||{PAM}\TEMP\DATA_MEAS.DAT|0.0l2\n0\n0\n0\n0\n0\n"}).ToArray())})(0)
+        Assert.Equal("CMM_PRG_ERR", a("RESULT"))
+        SkipXLS = True
+        a = Session.Exchange(m_Page, {DialogResult.OK}, {"CMM_END.TXT", "REQUEST=CMM_GO", "OFFSETS=x",
+                     "JOB=" & Job("P620_ELE.PRG", cut.Concat({"FILE||{PAM}\TEMP\DATA_MEAS.DAT|999\n999\n999\n999\n999\n999\n"}).ToArray())})(0)
+        Assert.Equal("CMM_PRG_ERR", a("RESULT"))
+        Assert.EndsWith("MY_CMM_OFF.TXT doesn't exist!", a("MESSAGE"))
         ClosePcdmis()
         a = Exchange({"CMM_END.TXT", "REQUEST=CMM_GO", "JOB=" & program, "OFFSETS=x"})(0)
         Assert.Equal("CMM_PRG_ERR", a("RESULT"))

@@ -17,17 +17,29 @@ Public Class RuleTests
 
     ' One position whose cuts measured these values against nominal 10 with tolerances of 0.5.
     Private Shared Sub OnePosition(plusTolerance As String, ParamArray measured As Double())
-        ReDim FLAG.FLG_VAL(measured.Length)
-        For i As Integer = 1 To measured.Length
-            FLAG.FLG_VAL(i).NOMIN = "10" : FLAG.FLG_VAL(i).MVAL = measured(i - 1).ToString(CultureInfo.InvariantCulture)
+        Positions(plusTolerance, measured)
+    End Sub
+
+    ' Pallet positions 1, 2 ... whose cuts measured these values; a position without values is empty.
+    Private Shared Sub Positions(plusTolerance As String, ParamArray measured As Double()())
+        Dim all As Double() = measured.SelectMany(Function(m) m).ToArray()
+        ReDim FLAG.FLG_VAL(all.Length)
+        For i As Integer = 1 To all.Length
+            FLAG.FLG_VAL(i).NOMIN = "10" : FLAG.FLG_VAL(i).MVAL = all(i - 1).ToString(CultureInfo.InvariantCulture)
             FLAG.FLG_VAL(i).PTOL = plusTolerance : FLAG.FLG_VAL(i).MTOL = "0.500" : FLAG.FLG_VAL(i).DEV = "0" : FLAG.FLG_VAL(i).OOT = "0"
         Next
-        EACH_CUT(1) = measured.Length : IFlag = measured.Length : PalletLocationsNo = 1
-        ReDim WKP_LOC(50) : WKP_LOC(1) = 1
-        ReDim PALLET_SN(1) : PALLET_SN(1) = "1"
+        IFlag = all.Length : PalletLocationsNo = measured.Length
+        ReDim WKP_LOC(50) : ReDim PALLET_SN(measured.Length)
+        For p As Integer = 1 To measured.Length
+            EACH_CUT(p) = measured(p - 1).Length : WKP_LOC(p) = If(measured(p - 1).Length > 0, 1, 0) : PALLET_SN(p) = CStr(p)
+        Next
         ReDim CMM_RESPONSE.PARTCHK(50)
         CMM_RESPONSE.POSITION = "ALL"
     End Sub
+
+    Private Shared Function PartChecks() As String()
+        Return CMM_RESPONSE.PARTCHK.Skip(1).Take(PalletLocationsNo).ToArray()
+    End Function
 
     Private Shared Function Bands() As Double()
         Return Enumerable.Range(1, FLAG.FLG_VAL.Length - 1).Select(Function(i) CDbl(FLAG.FLG_VAL(i).FLG)).ToArray()
@@ -37,9 +49,10 @@ Public Class RuleTests
     Public Sub SetFlagBandsAtTheirEdges()
         OnUi(Sub()
                  MeasType = "ELE"
-                 OnePosition("0.500", 10.2, 10.375, 10, 9.625, 9.626, 10.6, 9.4)
+                 ' A value on a tolerance limit is still in tolerance.
+                 OnePosition("0.500", 10.2, 10.375, 10, 9.625, 9.626, 10.6, 10.5, 9.4, 9.5)
                  HS_MeasurementProcess.SET_FLAG(1)
-                 Assert.Equal({1.0, 2, -1, -2, -1, 3, -3}, Bands())
+                 Assert.Equal({1.0, 2, -1, -2, -1, 3, 2, -3, -2}, Bands())
                  OnePosition("-0.500", 10.2, 10.6)
                  HS_MeasurementProcess.SET_FLAG(1)
                  Assert.Equal({-1.0, -3}, Bands())
@@ -50,14 +63,37 @@ Public Class RuleTests
     Public Sub SetReworkFlagBandsAtTheirEdgesAndPartChecks()
         OnUi(Sub()
                  MeasType = "QUA"
-                 OnePosition("0.500", 10.2, 10.375, 10, 9.625, 9.626)
+                 OnePosition("0.500", 10.2, 10.375, 10, 9.625, 9.626, 10.5, 9.5)
                  HS_MeasurementProcess.SET_REWORK_FLAG(1)
-                 Assert.Equal({1.0, 2, -1, -2, -1}, Bands())
+                 Assert.Equal({1.0, 2, -1, -2, -1, 2, -2}, Bands())
                  Assert.Equal("CMM_PART_OK", CMM_RESPONSE.PARTCHK(1))
                  OnePosition("-0.500", 10.2, 10.6)
                  HS_MeasurementProcess.SET_REWORK_FLAG(1)
                  Assert.Equal({-1.0, -3}, Bands())
                  Assert.Equal("CMM_PART_ERR", CMM_RESPONSE.PARTCHK(1))
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EachPositionIsCheckedOnItsOwnFlags()
+        OnUi(Sub()
+                 ' A rejected position does not end the check, nor reject the positions after it.
+                 MeasType = "WKP"
+                 Positions("0.500", {10.6, 10}, {10.1, 10})
+                 HS_MeasurementProcess.SET_FLAG(2)
+                 Assert.Equal({"CMM_PART_ERR", "CMM_PART_OK"}, PartChecks())
+                 MeasType = "QUA"
+                 Positions("0.500", {}, {10.6, 10}, {10.1, 10})
+                 HS_MeasurementProcess.SET_REWORK_FLAG(3)
+                 Assert.Equal({Nothing, "CMM_PART_ERR", "CMM_PART_OK"}, PartChecks())
+                 ' For an electrode the first rejected cut ends the check, its position rejected.
+                 MeasType = "ELE"
+                 Positions("0.500", {10.1, 10.6})
+                 HS_MeasurementProcess.SET_FLAG(1)
+                 Assert.Equal({"CMM_PART_ERR"}, PartChecks())
+                 Positions("0.500", {10.1, 10.6})
+                 HS_MeasurementProcess.SET_REWORK_FLAG(1)
+                 Assert.Equal({"CMM_PART_ERR"}, PartChecks())
              End Sub)
     End Sub
 
@@ -84,6 +120,12 @@ Public Class RuleTests
                  Assert.Equal(EDM_Languages.LANG(9217), PART_STATUS)
                  Assert.True(DORLALIN.My.MyProject.Forms.MainPage.PartStatusImg.Visible)
              End Sub)
+        ' A serial that is no number ends the check, which then fails.
+        OnUi(Sub()
+                 PalletLocationsNo = 2 : PALLET_SN(1) = "A1"
+                 Assert.False(HS_MeasurementProcess.CHK_PART_STATUS())
+             End Sub, {DialogResult.OK})
+        Assert.Contains("Error in CHK_PART_STATUS", Shown.Single())
     End Sub
 
     <Fact>

@@ -64,11 +64,13 @@ Public Class ScreenTests
 
     <Fact>
     Public Sub StartupConfigurationStoresFoldersAndOutput()
+        ' A Windows path typed without its closing backslash.
         Directory.CreateDirectory(CellFolder("ex2"))
+        Dim typed As String = CellFolder("ex2").Replace("/"c, "\"c).TrimEnd("\"c)
         OnUi(Sub() m_Page.OptionChk(0).Checked = True, {},
              Function(f)
                  Dim d As STARTUP_DLG = CType(f, STARTUP_DLG)
-                 d.SELDataExchangeFolder.Text = CellFolder("ex2")
+                 d.SELDataExchangeFolder.Text = typed
                  ' From text output to Word output (the dialog keeps the last choice shown).
                  d.Enable_TXT.Checked = True
                  d.Enable_WORD.Checked = True
@@ -76,9 +78,9 @@ Public Class ScreenTests
                  d.OKButton.PerformClick()
                  Return True
              End Function)
-        Assert.Equal(CellFolder("ex2") & "CMM_CMD.TXT", CMM_CMD)
-        Assert.Equal(CellFolder("ex2") & "CMM_END.TXT", CMM_END)
-        Assert.Equal(CellFolder("ex2"), Registry.GetValue(Options, "ExchangeFolder", ""))
+        Assert.Equal(typed & "\CMM_CMD.TXT", CMM_CMD)
+        Assert.Equal(typed & "\CMM_END.TXT", CMM_END)
+        Assert.Equal(typed & "\", Registry.GetValue(Options, "ExchangeFolder", ""))
         Assert.True(SkipPDF)
         Assert.False(DORLALIN.My.MySettings.Default.DefPark)
     End Sub
@@ -158,8 +160,11 @@ Public Class ScreenTests
                  Click(m_Page.CMM_ACTIVE_PICT)
                  Assert.Equal({0, "OFFLINE"}, {CMM_activ, CMM_NAME})
                  Assert.Equal(EDM_Languages.LANG(2021), m_Page.SLMESS(8).Text)
-                 m_Page.Check_SIM.CheckState = CheckState.Checked
+                 ' PC-DMIS started outside this program is attached to.
+                 Dim outside As New PCDLRN.Application()
                  Assert.True(DetectPCDMIS())
+                 m_Page.Check_SIM.CheckState = CheckState.Checked
+                 Assert.Equal(ROOT_DIR, PCDMIS_Folder)
                  Click(m_Page.CMM_ACTIVE_PICT)
                  Assert.Equal({1, "CMM1"}, {CMM_activ, CMM_NAME})
              End Sub)
@@ -170,6 +175,7 @@ Public Class ScreenTests
     Public Sub VersionSelectionListsAddsReadsAndStores()
         DORLALIN.My.MySettings.Default.ChangeVersionRequest = True
         Dim rows As Integer
+        Dim okForOtherRow As Boolean = True
         OnUi(Sub() m_Page.LoadAfterLicenceCheck(), {},
              Function(f)
                  If TypeOf f Is PathEntry Then
@@ -185,10 +191,18 @@ Public Class ScreenTests
                  v.lstPrograms.Items(rows - 1).Selected = True
                  v.GetPCD_Version.Checked = True
                  Assert.Equal("2019.2.0.0", v.VersionID.Text)
+                 ' Another row waits for its own version to be read.
+                 v.lstPrograms.Items(rows - 1).Selected = False
+                 v.lstPrograms.Items(0).Selected = True
+                 okForOtherRow = v.OK_Button.Enabled
+                 v.lstPrograms.Items(0).Selected = False
+                 v.lstPrograms.Items(rows - 1).Selected = True
+                 v.GetPCD_Version.Checked = True
                  v.OK_Button.PerformClick()
                  Return True
              End Function)
         Assert.Equal(3, rows)
+        Assert.False(okForOtherRow)
         Assert.Equal({"2019.2.0.0", ROOT_DIR.TrimEnd("/"c) & "\"}, {DORLALIN.My.MySettings.Default.PCD_Version, DORLALIN.My.MySettings.Default.PCD_Folder})
     End Sub
 
@@ -284,10 +298,15 @@ Public Class ScreenTests
         Dim program As String = (CellFolder("prg") & "P900_ELE.PRG").Replace("/"c, "\"c)
         File.WriteAllLines(CellFolder("prg") & "P900_ELE.PRG", {"LABEL|PARAM", "COMMENT||x", "ASSIGN||PAM|""x""", "ASSIGN||COMM|""y""", "LABEL|END_PARAM",
                            "LABEL|PROCESS", "LABEL|EDM_1", "DIM||1002|C1||10|0.02|0.02|10.01", "LABEL|EDM_END", "FILE||{PAM}\TEMP\DATA_MEAS.DAT|0.01\n0\n0\n0\n0\n0\n"})
-        Dim refused As Boolean
+        Dim refused, closed, cancelled As Boolean
         OnUi(Sub() m_Page.OkButton.PerformClick(), {},
              Function(f)
                  Select Case True
+                     Case TypeOf f Is SEL_FILE And Not closed
+                         ' Closed as from its title bar, which cancels the choice.
+                         closed = True
+                         f.Close()
+                         Return False
                      Case TypeOf f Is SEL_FILE
                          Dim files As SEL_FILE = CType(f, SEL_FILE)
                          files.FILE_NAME.Text = "\tmp\notes.txt"
@@ -298,6 +317,8 @@ Public Class ScreenTests
                      Case TypeOf f Is HS_MeasWKP
                          Dim measure As HS_MeasWKP = CType(f, HS_MeasWKP)
                          measure.MeasOption(1).CheckState = CheckState.Checked
+                         cancelled = measure.MeasOption(1).CheckState = CheckState.Unchecked
+                         measure.MeasOption(1).CheckState = CheckState.Checked
                          Assert.True(measure.StopButton.Enabled)
                          measure.StopButton.PerformClick()
                      Case Else
@@ -306,6 +327,7 @@ Public Class ScreenTests
                  End Select
                  Return True
              End Function)
+        Assert.True(cancelled)
         Assert.True(refused)
         Assert.Equal("1", CMM_RESPONSE.POSITION)
         Assert.True(File.Exists(CellFolder("off") & "OFFSET3R.TXT"))

@@ -125,6 +125,11 @@ Friend Module Session
     ' request into EXDIR\CMM_CMD.TXT and then CMM_BREAK. Each request is the answer file to wait for, then the request's lines. Returns each request's
     ' answers: ACK, then the keys of CMM_RES.TXT and CMM_END.TXT.
     Function Exchange(page As MainPage, ParamArray requests As String()()) As List(Of Dictionary(Of String, String))
+        Return Exchange(page, {}, requests)
+    End Function
+
+    ' As above, while the message boxes the jobs show get replies, as in OnUi.
+    Function Exchange(page As MainPage, replies As DialogResult(), ParamArray requests As String()()) As List(Of Dictionary(Of String, String))
         Dim ex As String = CellFolder("ex")
         Dim answers As New List(Of Dictionary(Of String, String))
         Dim controller As New Thread(
@@ -149,7 +154,7 @@ Friend Module Session
                 File.WriteAllText(ex & "CMM_CMD.TXT", "REQUEST=CMM_BREAK")
             End Sub)
         controller.Start()
-        OnUi(Sub() page.OptionChk(2).Checked = True)
+        OnUi(Sub() page.OptionChk(2).Checked = True, replies)
         controller.Join()
         Assert.Equal(99, HS_PCDMIS.ActiveOption)
         Return answers
