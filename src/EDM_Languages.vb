@@ -36,7 +36,8 @@ Module EDM_Languages
 			' File number 1 is fixed, so no other file may be open on number 1 while this runs.
 			' Only the first line is read.
 			FileOpen(1, ActiveLanguage_File_Name, OpenMode.Input)
-			ActiveLanguage = LineInput(1)
+			' An empty file means English, as a missing one does.
+			ActiveLanguage = If(EOF(1), "en", LineInput(1))
 			FileClose(1)
 		Else
 			' With no Language.dat, English is used.

@@ -191,9 +191,9 @@ ExitWithout:
 			' Disabled while a job runs and enabled again by RestoreIt.
 			StopButton.Enabled = False
 			Dim MyString As String
-            ' The time uses "hh", a 12-hour clock, so 02:05:09 and 14:05:09 both give "020509".
-            ' The month abbreviation follows the current culture.
-            PART_ID = CStr(Today.Date.ToString("MMM_dd_yyyy") & "_" & Format(TimeOfDay, "hhmmss"))
+            ' The time uses "HH", a 24-hour clock, so 14:05:09 gives "140509". The month
+            ' abbreviation follows the current culture.
+            PART_ID = CStr(Today.Date.ToString("MMM_dd_yyyy") & "_" & Format(TimeOfDay, "HHmmss"))
 
             If CMM_RESPONSE.PROTOCOL = "" Then CMM_RESPONSE.PROTOCOL = PDFDIR
             CMM_RESPONSE.PROTOCOL = PDFDIR

@@ -346,7 +346,7 @@ Partial Module HS_MeasurementProcess
                         End If
 
                     Else
-                        If (PCD_CMD.Type <> 1201) Or 1001 Then
+                        If (PCD_CMD.Type <> 1201) And (PCD_CMD.Type <> 1001) Then
                             Msg = "3 " & Str(PCD_CMD.Type) & "    " & PCD_CMD.TypeDescription & "    " & PCD_CMD.DimensionCommand.ID
                             Call DEBUG_MSG(Msg)
                             PAGINA_NOUA.Cells(S, 1).Font.Bold = True

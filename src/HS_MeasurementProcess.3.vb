@@ -185,7 +185,7 @@ Execution_Completed:
             PROG_NO = Left(Obj_Messung.Prg_Short, Len(Obj_Messung.Prg_Short) - 4)
             ' PART_ID joins date and time, and every report name is built from it. Two runs within
             ' the same second get the same file names.
-            PART_ID = Today.Date.ToString("MMM" & "_" & "dd" & "_" & "yyyy") & "_" & Format(TimeOfDay, "hhmmss")
+            PART_ID = Today.Date.ToString("MMM" & "_" & "dd" & "_" & "yyyy") & "_" & Format(TimeOfDay, "HHmmss")
 
             If CMM_RESPONSE.PROTOCOL = "" Then
                 CMM_RESPONSE.PROTOCOL = PDFDIR

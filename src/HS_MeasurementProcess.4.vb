@@ -258,7 +258,7 @@ Next_I:
                             End If
 
                             If ActPosNo > 1 Then
-                                StandError = LANG(2106) & ": " + Str(FLG) & "   S/N: " + PALLET_SN(ActPosNo) & " :" & LANG(2104)
+                                StandError = LANG(2106) & ": " + Str(FLG) & "   S/N: " + PALLET_SN(FLG) & " :" & LANG(2104)
                                 PRINT_MSG(StandError)
                                 StandError = ""
                                 PRINT_MSG(StandError)

@@ -446,7 +446,7 @@ Partial Module HS_MeasurementProcess
 			GET_ALL_TIME(Elapsed_Time)
 
 			'Verifica tempo di esecuzione > di 10 secondi
-			IntTime = Decimal.Divide(Math.Round(New Decimal(Elapsed_Time.Seconds * 1000 + Elapsed_Time.Milliseconds)), 1000)
+			IntTime = Decimal.Divide(Math.Round(New Decimal(Elapsed_Time.TotalMilliseconds)), 1000)
 			If IntTime < 10 Then
 				Sleep((10 - IntTime) * 1000)
 			End If

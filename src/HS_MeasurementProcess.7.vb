@@ -317,9 +317,8 @@ QuitPcdmis:
             time = watch.Elapsed
             GET_ALL_TIME(time)
 
-            ' Time is rounded to whole seconds, and only the Seconds component of the elapsed time
-            ' is used. For example, 4.3 s gives 4.
-            RunTime = Math.Round(CDec(time.Seconds * 1000 + time.Milliseconds)) / 1000
+            ' Time is rounded to whole seconds. For example, 4.3 s gives 4.
+            RunTime = Math.Round(CDec(time.TotalMilliseconds)) / 1000
 
             ' Runs shorter than 10 seconds are padded, so 4 s sleeps for 6000 ms.
             If RunTime < 10 Then
@@ -330,6 +329,8 @@ QuitPcdmis:
 
         Catch e As Exception
             RunPartProgramQuality = False
+            ' Closes the programs left open in PC-DMIS.
+            If Not APP_PCDMIS Is Nothing Then APP_PCDMIS.Quit()
             Dim st As StackTrace = New StackTrace(e, True)
             ' File line numbers are only available when debug symbols are deployed. Otherwise 0 is
             ' shown.

@@ -57,12 +57,16 @@ Partial Module HS_MeasurementProcess
         ' The extra parentheses pass a copy of EXCEL_FILE, so the callee cannot change the path
         ' used by SaveAs.
         Call EDMOutputXlsSheets((EXCEL_FILE))
-        REZULTATE.SaveAs(EXCEL_FILE)
-        REZULTATE.Close()
-        REZULTATE = Nothing
-        AppEXCEL.Workbooks.Close()
-        AppEXCEL.Quit()
-        AppEXCEL = Nothing
+        ' Excel is closed and quit also when the workbook cannot be saved.
+        Try
+            REZULTATE.SaveAs(EXCEL_FILE)
+        Finally
+            REZULTATE.Close()
+            REZULTATE = Nothing
+            AppEXCEL.Workbooks.Close()
+            AppEXCEL.Quit()
+            AppEXCEL = Nothing
+        End Try
         ' The operator is told only after the file is saved and Excel has quit.
         Call DISPLAY_MSG(LANG(2102))
         Call CloseExcel()

@@ -1205,9 +1205,9 @@ End_DBG_MESSAGes:
                             PCD_Found = True
                             PCD_Installed = False
                         Else
-                            ' DisplayIcon is taken as quoted, so its first and last characters are
-                            ' cut: "C:\P\Pcdlrn.exe" becomes C:\P\Pcdlrn.exe.
-                            MY_EXE = Mid(MY_EXE, 2, Len(MY_EXE) - 2)
+                            ' The quotes around DisplayIcon, where it has them, are cut:
+                            ' "C:\P\Pcdlrn.exe" becomes C:\P\Pcdlrn.exe.
+                            MY_EXE = MY_EXE.Trim(""""c)
                             PCD_Installed = True
                         End If
                         CheckForInstEXE = True

@@ -30,12 +30,13 @@ Partial Class HS_SPLASH
         ' 412.5 becomes 412.
         HEADER1.Left = (Me.Width - HEADER1.Width) / 2
         HEADER1.Top = (Me.Height - HEADER1.Height) / 2
-        REV_NO.Left = (Me.Width - REV_NO.Width) / 2
         REV_NO.Top = HEADER1.Top + HEADER1.Height + REV_NO.Height + 10
         REV_NO.BackColor = System.Drawing.Color.Transparent
         REV_NO.AutoSize = True
         REV_NO.Font = New System.Drawing.Font("Arial Unicode MS", 8)
         REV_NO.Text = My.Application.Info.ProductName & " Ver. " & System.Windows.Forms.Application.ProductVersion
+        ' Centred once its text has sized it.
+        REV_NO.Left = (Me.Width - REV_NO.Width) / 2
         PCD_STATUS_MSG.BackColor = System.Drawing.Color.Transparent
         PCD_STATUS_MSG.Left = (Me.Width - PCD_STATUS_MSG.Width) / 2
         PCD_STATUS_MSG.Top = REV_NO.Top + REV_NO.Height + REV_NO.Height + 10
@@ -321,6 +322,7 @@ Module WinResize
             ' The bitmap width already equals DimRef after rounding, so xx is normally 0.
             xx = (DimRef - bmp.Width) / 2
             imgResized.DrawImage(bmpOriginal, xx, xx, bmp.Width, bmp.Height)
+            imgResized.Dispose()
             DestImg.Image = bmp ' part of the same size of the control
             bmpOriginal.Dispose()
 

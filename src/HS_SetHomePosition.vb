@@ -58,12 +58,11 @@ EventExitSub:
 
         ReadPointCmd.Image = System.Drawing.Image.FromFile((ROOT_DIR & "Graphics\GET_POINT.bmp"))
 
-        ' This overrides the PC-DMIS check above, so the button's final state depends on DefPark
-        ' alone.
+        ' With DefPark off the button is disabled; with it on, the PC-DMIS check above stands.
         If My.Settings.DefPark = False Then
             Me.ReadPointCmd.Enabled = False
         Else
-            Me.ReadPointCmd.Enabled = True
+            Me.ReadPointCmd.Enabled = Not APP_PCDMIS Is Nothing
         End If
 
     End Sub

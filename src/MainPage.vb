@@ -582,12 +582,11 @@ Partial Friend Class MainPage
                     StopButton.Enabled = True                             'enable STOP delay button
                     StopButton.Cursor = Cursors.Arrow
 
-                    ' Runs one job per pass until Stop clears WaitingLoopIsActive. The flag is
-                    ' checked only inside the wait for a command and is set again at the start of
-                    ' every pass.
+                    ' Runs one job per pass until Stop clears WaitingLoopIsActive. The flag is set
+                    ' once, before the first pass, and checked inside the wait for a command and
+                    ' after each job, so a Stop during a job ends the loop once the job is done.
+                    HS_PCDMIS.WaitingLoopIsActive = True
                     Do
-
-                        HS_PCDMIS.WaitingLoopIsActive = True
 
                         Me.Cursor = Cursors.WaitCursor
                         ' Polls every 50 ms. DoEvents lets StopButton_Click run and clear the
@@ -769,7 +768,7 @@ Partial Friend Class MainPage
                                 LogDate = Format(Today, "ddMMMyyyy") & "_" & Format(TimeOfDay, "HHmmss")
                                 PrintLine(7, LogDate & "PCDLRN has been restarted")
                                 Console.WriteLine(LogDate & " PCDLRN has been restarted")
-                                Do While (Process.GetProcessesByName(HS_PCDMIS.SelProc) Is Nothing)
+                                Do While (Process.GetProcessesByName(HS_PCDMIS.SelProc).Length = 0)
                                     HS_PCDMIS.Sleep(100)
                                     Application.DoEvents()
                                 Loop
@@ -783,7 +782,7 @@ Partial Friend Class MainPage
 
                         WinResize.KillProcessNet("WaitForRequest")
 
-                    Loop
+                    Loop While HS_PCDMIS.WaitingLoopIsActive
 
 CLOSE_LOOP:
 

@@ -28,6 +28,7 @@ Module MakeItNice
                 Exit For
             End If
         Next MyForm
+        myPen.Dispose()
     End Sub
 
     Public Sub MakeUpButton(ByVal MyButton As System.Windows.Forms.Button, ByVal MyPictName As String)

@@ -4,13 +4,14 @@ Option Explicit On
 Public Class PathEntry
 
     ''' <summary>
-    ''' Cleared so a cancelled dialog gives an empty path instead of the designer default name.
+    ''' Cleared so that no designer default name is offered; a cancelled dialog leaves the path as
+    ''' it was.
     ''' </summary>
     Private Sub btFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btFind.Click
         dlgFile.Title = "Locate target PCDLRN.exe"
         dlgFile.InitialDirectory = "C:\program files"
         dlgFile.FileName = ""
-        dlgFile.ShowDialog()
+        If dlgFile.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         tbPath.Text = dlgFile.FileName
         If tbName.Text = "" Then tbName.Text = "PC-DMIS XX"
         Dim MyExeName = dlgFile.SafeFileName

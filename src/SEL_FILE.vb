@@ -48,8 +48,8 @@ Friend Class SEL_FILE
                     DIR_NAME.Path = SELECTED_DRV
                 Else
                     INPUT_DIR = VB.Left(path1, I)
-                    If Err.Number = 76 Then DIR_NAME.Path = "C:\"
                     DIR_NAME.Path = INPUT_DIR
+                    If Err.Number = 76 Then DIR_NAME.Path = "C:\"
                 End If
                 If path1 <> "" Then
                     FILE_NAME.Text = path1
@@ -94,6 +94,11 @@ CONTINUE_READ:
 
     Private Sub FILE_LIST_DoubleClick(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles FILE_LIST.DoubleClick
         SELECTED_FILE = FILE_LIST.Path & "\" & FILE_LIST.Items(FILE_LIST.SelectedIndex)
+        ' A file that is no part program is refused, as OK refuses it.
+        If InStr(1, SELECTED_FILE, ".PRG", CompareMethod.Text) = 0 Then
+            MainPage.ERRORS.Text = LANG(564)
+            Exit Sub
+        End If
         MainPage.ProgramNameText.Text = SELECTED_FILE
         FILE_NAME.Text = SELECTED_FILE
         Result = 2
@@ -140,8 +145,8 @@ EventExitSub:
         FILE_NAME.Text = FILE_LIST.Path
         If VB.Right(FILE_NAME.Text, 1) <> "\" Then
             FILE_NAME.Text = FILE_NAME.Text & "\"
-            SELECTED_FILE = FILE_NAME.Text
         End If
+        SELECTED_FILE = FILE_NAME.Text
         INPUT_DIR = SELECTED_FILE
     End Sub
 

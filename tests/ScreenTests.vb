@@ -174,34 +174,46 @@ Public Class ScreenTests
     <Fact>
     Public Sub VersionSelectionListsAddsReadsAndStores()
         DORLALIN.My.MySettings.Default.ChangeVersionRequest = True
+        ' An installation whose icon path has no quotes.
+        Dim uninstall As String = "Software\Microsoft\Windows\CurrentVersion\Uninstall\"
+        Registry.SetValue("HKEY_LOCAL_MACHINE\" & uninstall & "PCDLRN-2018", "DisplayName", "PC-DMIS 2018 R1")
+        Registry.SetValue("HKEY_LOCAL_MACHINE\" & uninstall & "PCDLRN-2018", "DisplayIcon", ROOT_DIR & "PCDLRN.exe")
         Dim rows As Integer
         Dim okForOtherRow As Boolean = True
-        OnUi(Sub() m_Page.LoadAfterLicenceCheck(), {},
-             Function(f)
-                 If TypeOf f Is PathEntry Then
-                     CType(f, PathEntry).tbName.Text = "PC-DMIS added"
-                     CType(f, PathEntry).tbPath.Text = ROOT_DIR & "Pcdlrn.Exe"
-                     CType(f, PathEntry).btOK.PerformClick()
+        Dim unquotedPath As String = ""
+        Try
+            OnUi(Sub() m_Page.LoadAfterLicenceCheck(), {},
+                 Function(f)
+                     If TypeOf f Is PathEntry Then
+                         CType(f, PathEntry).tbName.Text = "PC-DMIS added"
+                         CType(f, PathEntry).tbPath.Text = ROOT_DIR & "Pcdlrn.Exe"
+                         CType(f, PathEntry).btOK.PerformClick()
+                         Return True
+                     End If
+                     Dim v As Show_PCDMISversion = CType(f, Show_PCDMISversion)
+                     Dim listed As List(Of ListViewItem) = v.lstPrograms.Items.Cast(Of ListViewItem)().ToList()
+                     Assert.Contains(listed, Function(i) i.SubItems(1).Text.StartsWith("PC-DMIS 2019.2.0.0"))
+                     unquotedPath = listed.FirstOrDefault(Function(i) i.SubItems(1).Text = "PC-DMIS 2018 R1")?.SubItems(2).Text
+                     v.btAdd.PerformClick()
+                     rows = v.lstPrograms.Items.Count
+                     v.lstPrograms.Items(rows - 1).Selected = True
+                     v.GetPCD_Version.Checked = True
+                     Assert.Equal("2019.2.0.0", v.VersionID.Text)
+                     ' Another row waits for its own version to be read.
+                     v.lstPrograms.Items(rows - 1).Selected = False
+                     v.lstPrograms.Items(0).Selected = True
+                     okForOtherRow = v.OK_Button.Enabled
+                     v.lstPrograms.Items(0).Selected = False
+                     v.lstPrograms.Items(rows - 1).Selected = True
+                     v.GetPCD_Version.Checked = True
+                     v.OK_Button.PerformClick()
                      Return True
-                 End If
-                 Dim v As Show_PCDMISversion = CType(f, Show_PCDMISversion)
-                 Assert.StartsWith("PC-DMIS 2019.2.0.0", v.lstPrograms.Items(0).SubItems(1).Text)
-                 v.btAdd.PerformClick()
-                 rows = v.lstPrograms.Items.Count
-                 v.lstPrograms.Items(rows - 1).Selected = True
-                 v.GetPCD_Version.Checked = True
-                 Assert.Equal("2019.2.0.0", v.VersionID.Text)
-                 ' Another row waits for its own version to be read.
-                 v.lstPrograms.Items(rows - 1).Selected = False
-                 v.lstPrograms.Items(0).Selected = True
-                 okForOtherRow = v.OK_Button.Enabled
-                 v.lstPrograms.Items(0).Selected = False
-                 v.lstPrograms.Items(rows - 1).Selected = True
-                 v.GetPCD_Version.Checked = True
-                 v.OK_Button.PerformClick()
-                 Return True
-             End Function)
-        Assert.Equal(3, rows)
+                 End Function)
+        Finally
+            Registry.LocalMachine.DeleteSubKeyTree(uninstall & "PCDLRN-2018")
+        End Try
+        Assert.Equal(4, rows)
+        Assert.Equal(ROOT_DIR & "PCDLRN.exe", unquotedPath)
         Assert.False(okForOtherRow)
         Assert.Equal({"2019.2.0.0", ROOT_DIR.TrimEnd("/"c) & "\"}, {DORLALIN.My.MySettings.Default.PCD_Version, DORLALIN.My.MySettings.Default.PCD_Folder})
     End Sub
