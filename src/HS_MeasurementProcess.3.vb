@@ -18,9 +18,9 @@ Partial Module HS_MeasurementProcess
             DIFX = CUSTOMER.CMMX - NEWX
             DIFY = CUSTOMER.CMMY - NEWY
             DIFZ = CUSTOMER.CMMZ - NEWZ
-            If DIFX > My.Settings.SPHERE_TOLERANCE Or _
-               DIFY > My.Settings.SPHERE_TOLERANCE Or _
-               DIFZ > My.Settings.SPHERE_TOLERANCE Then
+            If Math.Abs(DIFX) > My.Settings.SPHERE_TOLERANCE Or _
+               Math.Abs(DIFY) > My.Settings.SPHERE_TOLERANCE Or _
+               Math.Abs(DIFZ) > My.Settings.SPHERE_TOLERANCE Then
                 Msg = "Sphere position outside tolerance! Reference systems will be updated automatically" & vbCrLf
                 Call PRINT_MSG(Msg)
             End If

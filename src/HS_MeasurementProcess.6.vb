@@ -453,6 +453,8 @@ Partial Module HS_MeasurementProcess
 
 		Catch ex As Exception
 			RunPartProgramOffsets = False
+			' Closes the programs left open in PC-DMIS.
+			If Not APP_PCDMIS Is Nothing Then APP_PCDMIS.Quit()
 			Dim st As New StackTrace(ex, True)
 			' Frame 0 is where the exception was thrown. The line number reads 0 when no debug
 			' symbols are available.

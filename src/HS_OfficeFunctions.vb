@@ -30,7 +30,7 @@ Module HS_OfficeFunctions
     Declare Function GetWindowText Lib "user32" Alias "GetWindowTextA" (ByVal hWnd As IntPtr, ByVal lpWindowText As System.Text.StringBuilder, ByVal nMaxCount As Integer) As Integer
     Declare Function GetWindowRect Lib "user32" (ByVal hwnd As Integer, ByRef lpRect As WinResize.RECT) As Integer
 
-    Declare Auto Function GetProfileSection Lib "kernel32" Alias "GetProfileSectionA" (ByVal lpAppName As String, ByVal lpReturnedString As String, ByVal nSize As Integer) As Integer
+    Declare Function GetProfileSection Lib "kernel32" Alias "GetProfileSectionA" (ByVal lpAppName As String, ByVal lpReturnedString As String, ByVal nSize As Integer) As Integer
     Declare Function GetProfileString Lib "kernel32" Alias "GetProfileStringA" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer) As Integer
     #If Not WIN32_STANDIN Then
     Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
@@ -124,7 +124,7 @@ Module HS_OfficeFunctions
     End Structure
 
     Public Const SYNCHRONIZE As Integer = &H100000
-    Public Const INFINITE As Integer = &HFFFF
+    Public Const INFINITE As Integer = &HFFFFFFFF
     Public Const IDLE_PRIORITY_CLASS As Integer = &H40
     Public Const NORMAL_PRIORITY_CLASS As Integer = &H20
     Public Const SWP_NOSIZE As Integer = &H1
@@ -799,6 +799,7 @@ CHECKTIMEOUT_FAILED:
             ' False.
             MyInst = CreateObject(MyApp)
             CheckIfInstalled = True
+            MyInst.Quit()
         Catch
             CheckIfInstalled = False
         End Try

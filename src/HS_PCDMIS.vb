@@ -895,6 +895,8 @@ EXIT_CHECK_EXCEL:
         MyWord.Visible = True
         MyWord.WindowState = Word.WdWindowState.wdWindowStateNormal
 No_Application:
+        ' Word is quit when the document did not open, so no hidden Word stays behind.
+        If iDocument Is Nothing And Not MyWord Is Nothing Then MyWord.Quit()
         iDocument = Nothing
         MyWord = Nothing
 EXIT_CHECK_MESSAGES_FILE:
@@ -973,7 +975,7 @@ End_DBG_MESSAGes:
             FIRST_CALL = False
             cInterval = DateInterval.Second
             END_TIME = Now
-            ALL_TIME = Microsoft.VisualBasic.DateAdd(DateInterval.Second, d_sec.Seconds, START_TIME)
+            ALL_TIME = Microsoft.VisualBasic.DateAdd(DateInterval.Second, d_sec.TotalSeconds, START_TIME)
             PRINT_MSG("End Time      : " & Format(END_TIME, "HH:mm:ss") & vbCrLf & "Elapsed Time  : " & Elapsed.Duration.ToString & vbCrLf)
         End If
         MainPage.TIME_ON(1).Text = Format(TimeOfDay, "HH:mm")
@@ -1224,7 +1226,9 @@ End_DBG_MESSAGes:
                         lst.SubItems.Insert(2, New ListViewItem.ListViewSubItem(Nothing, MY_EXE))
                     End If
                 End If
+                SubReg.Close()
             Next
+            Reg.Close()
             If My.Settings.PCD_Version <> "" And My.Settings.PCD_Version <> "NONE" And
                 My.Settings.PCD_Folder <> "" And My.Settings.PCD_Folder <> "NONE" Then
                 lst = Show_PCDMISversion.lstPrograms.Items.Add(CStr(lst.Index + 1))
@@ -1558,7 +1562,6 @@ Precision_Set:
                     If MaxUSRobjCnt < USRobjCnt Then MaxUSRobjCnt = USRobjCnt
                     If MaxGDIobjCnt < GDIobjCnt Then MaxGDIobjCnt = GDIobjCnt
                     PrintLine(7, "PCDLRN : USER Objects: " & MaxUSRobjCnt.ToString & "      GDI Objects: " & MaxGDIobjCnt.ToString)
-                    Process.LeaveDebugMode()
                     Exit For
                 End If
                 PCDProcId += 1
@@ -1567,6 +1570,7 @@ Precision_Set:
                 GDIobjCnt = -1
             End Try
         Next
+        Process.LeaveDebugMode()
 
 
     End Sub
