@@ -56,10 +56,10 @@ Partial Public Class STARTUP_DLG
         EXDIR = Trim(My.MySettings.Default.DataExchangeFolder)
         EDMDIR = Trim(My.MySettings.Default.OffsetsFolder)
         PDFDIR = Trim(My.MySettings.Default.ReportsFolder)
-        ' A folder typed without its closing backslash gets one, in the settings too.
-        If Microsoft.VisualBasic.Right(EXDIR, 1) <> "\" Then EXDIR = EXDIR & "\" : My.MySettings.Default.DataExchangeFolder = EXDIR
-        If Microsoft.VisualBasic.Right(EDMDIR, 1) <> "\" Then EDMDIR = EDMDIR & "\" : My.MySettings.Default.OffsetsFolder = EDMDIR
-        If Microsoft.VisualBasic.Right(PDFDIR, 1) <> "\" Then PDFDIR = PDFDIR & "\" : My.MySettings.Default.ReportsFolder = PDFDIR
+        ' A folder typed without its closing separator gets a backslash, in the settings too.
+        If Not EXDIR Like "*[\/]" Then EXDIR = EXDIR & "\" : My.MySettings.Default.DataExchangeFolder = EXDIR
+        If Not EDMDIR Like "*[\/]" Then EDMDIR = EDMDIR & "\" : My.MySettings.Default.OffsetsFolder = EDMDIR
+        If Not PDFDIR Like "*[\/]" Then PDFDIR = PDFDIR & "\" : My.MySettings.Default.ReportsFolder = PDFDIR
         ChuckPartProgram1 = SELChuckPRG1.Text
         ChuckPartProgram2 = SELChuckPRG2.Text
         My.Computer.Registry.SetValue(keyOptions, "PCD_LastStatus", PCDMIS_activ)
