@@ -262,7 +262,7 @@ Partial Module HS_MeasurementProcess
 
                         ' Types 1200 and 1000 write no axis row in this branch, while still
                         ' counting a row at LOOP_J.
-                        If (PCD_CMD.Type <> 1200) And (PCD_CMD.Type <> 1000) Then
+                        If (PCD_CMD.Type <> OBTYPE.DIMENSION_TRUE_START_POSITION) And (PCD_CMD.Type <> OBTYPE.DIMENSION_START_LOCATION) Then
                             Msg = "2 " & Str(PCD_CMD.Type) & "    " & PCD_CMD.TypeDescription & "    " & PCD_CMD.DimensionCommand.ID
                             Call DEBUG_MSG(Msg)
                             If PCD_CMD.DimensionCommand.ID <> "" Then S = S + 1
@@ -346,7 +346,7 @@ Partial Module HS_MeasurementProcess
                         End If
 
                     Else
-                        If (PCD_CMD.Type <> 1201) And (PCD_CMD.Type <> 1001) Then
+                        If (PCD_CMD.Type <> OBTYPE.DIMENSION_TRUE_END_POSITION) And (PCD_CMD.Type <> OBTYPE.DIMENSION_END_LOCATION) Then
                             Msg = "3 " & Str(PCD_CMD.Type) & "    " & PCD_CMD.TypeDescription & "    " & PCD_CMD.DimensionCommand.ID
                             Call DEBUG_MSG(Msg)
                             PAGINA_NOUA.Cells(S, 1).Font.Bold = True

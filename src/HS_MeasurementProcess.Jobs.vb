@@ -117,7 +117,7 @@ Execution_Completed:
                     MESS_FILE_PDF = CMM_RESPONSE.PROTOCOL & PROG_NO & "_" & PART_ID & ".TXT"
                     bMESS_FILE_PDF = TODAY_DIR & "\" & PROG_NO & "_" & PART_ID & ".TXT"
                     FpathFname = MESS_FILE_PDF
-                    PrintLine(9, " TXT File created as " & MESS_FILE_PDF)
+                    PrintLine(dbfile, " TXT File created as " & MESS_FILE_PDF)
                     Call CopyFile(MY_CMM_OUT, bMESS_FILE_PDF)
                     Call CopyFile(MY_CMM_OUT, MESS_FILE_PDF)
                 End If

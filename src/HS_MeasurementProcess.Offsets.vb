@@ -50,7 +50,7 @@ Partial Module HS_MeasurementProcess
 				Msg = "WKP Offsets Measurement"
 			End If
 
-			MainPage.SLMESS.Item(1).Text = LANG(2103) & " " & Msg & Chr(13) + Chr(10)
+			MainPage.SLMESS.Item(1).Text = LANG(2103) & " " & Msg & vbCrLf
 
 			PRINT_MSG((Msg))
 			DISPLAY_MSG((Msg))
@@ -59,7 +59,7 @@ Partial Module HS_MeasurementProcess
 
 			If DetectPCDMIS() = False Then
 				MainPage.ERRORS.Text = LANG(2109)
-				msgLine = LANG(2110) & " : " & part_name & " " & LANG(2111) & Chr(13) + Chr(10)
+				msgLine = LANG(2110) & " : " & part_name & " " & LANG(2111) & vbCrLf
 				PRINT_MSG(msgLine)
 				RunPartProgramOffsets = False
 				CMM_RESPONSE.MESSAGE = msgLine
@@ -96,11 +96,11 @@ Partial Module HS_MeasurementProcess
 				If HappyEndExec(part_name) = False Then
 					RunPartProgramOffsets = False
 					msgLine = LANG(2113) & " : " & part_name & " " & LANG(2114)
-					PRINT_MSG(msgLine & Chr(13) + Chr(10))
+					PRINT_MSG(msgLine & vbCrLf)
 					PCD_PART.Close()
 					CMM_RESPONSE.MESSAGE = msgLine
 				Else
-					msgLine = LANG(2113) & " : " & part_name & " " & LANG(2115) & Chr(13) + Chr(10)
+					msgLine = LANG(2113) & " : " & part_name & " " & LANG(2115) & vbCrLf
 					PRINT_MSG(msgLine)
 					If chk_if_exists(TmpFile) = True Then
 						MainPage.MESS.Item(2).Text = LANG(2116) & " " & TmpFile & " " & LANG(2117) & "..."
@@ -108,7 +108,7 @@ Partial Module HS_MeasurementProcess
 						' CLEARING THE DISPLAY_DATA SCREEN
 						MainPage.DISP_DATA.Visible = True
 
-						MainPage.DISP_DATA.Text = MainPage.DISP_DATA.Text & Chr(13) + Chr(10) & Chr(13) + Chr(10)
+						MainPage.DISP_DATA.Text = MainPage.DISP_DATA.Text & vbCrLf & vbCrLf
 
 						' Index 0 holds the slot count, so at most 50 slots fit.
 						ReDim WKP_LOC(50), CMM_RESPONSE.PARTCHK(50)
@@ -266,10 +266,10 @@ Partial Module HS_MeasurementProcess
 										If PalletsCount > 1 Then
 											PRINT_MSG("")
 											PRINT_MSG(LANG(2108) & ": " & Str(I) & "   S/N: " & PALLET_SN(I))
-											MainPage.DISP_DATA.Text = MainPage.DISP_DATA.Text & Chr(13) + Chr(10) & LANG(2108) & ": " & Str(I) & "   S/N: " & PALLET_SN(I) & Chr(13) + Chr(10)
+											MainPage.DISP_DATA.Text = MainPage.DISP_DATA.Text & vbCrLf & LANG(2108) & ": " & Str(I) & "   S/N: " & PALLET_SN(I) & vbCrLf
 										Else
 											PRINT_MSG("")
-											MainPage.DISP_DATA.Text = MainPage.DISP_DATA.Text & Chr(13) + Chr(10)
+											MainPage.DISP_DATA.Text = MainPage.DISP_DATA.Text & vbCrLf
 										End If
 								End Select
 
@@ -296,22 +296,22 @@ Partial Module HS_MeasurementProcess
 									' offset output.
 									If Obj_Messung.VALX = 999.0# Then
 										MyText(1) = "[EDM_" & Trim(Str(n)) & "]"
-										MainPage.DISP_DATA.Text = MainPage.DISP_DATA.Text & MyText(1) & Chr(13) + Chr(10) & Chr(13) + Chr(10)
+										MainPage.DISP_DATA.Text = MainPage.DISP_DATA.Text & MyText(1) & vbCrLf & vbCrLf
 										MyText(1) = "[EDM_" & Trim(Str(n)) & "] "
-										msgLine = MyText(1) & Chr(13) + Chr(10)
+										msgLine = MyText(1) & vbCrLf
 										PRINT_MSG(msgLine)
 									Else
 
-										MyText(1) = "[EDM_" & Trim(Str(n)) & "]" & Chr(9) & Chr(9)
+										MyText(1) = "[EDM_" & Trim(Str(n)) & "]" & vbTab & vbTab
 
-										MyText(2) = "X = " & FormatNumber(CDbl(Obj_Messung.VALX), DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(9) & Chr(9)
-										MyText(3) = "Y = " & FormatNumber(CDbl(Obj_Messung.VALY), DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(9 + DecimalPlaces - 3) & Chr(9)
-										MyText(4) = "Z = " & FormatNumber(CDbl(Obj_Messung.VALZ), DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(7) & Chr(9)
-										MyText(5) = "A = " & FormatNumber(CDbl(Obj_Messung.VALA), DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(7) & Chr(9)
-										MyText(6) = "B = " & FormatNumber(CDbl(Obj_Messung.VALB), DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(7) & Chr(9)
-										MyText(7) = "C = " & FormatNumber(CDbl(Obj_Messung.VALC), DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(7) & Chr(9)
+										MyText(2) = "X = " & FormatNumber(Obj_Messung.VALX, DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(9) & vbTab
+										MyText(3) = "Y = " & FormatNumber(Obj_Messung.VALY, DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(9 + DecimalPlaces - 3) & vbTab
+										MyText(4) = "Z = " & FormatNumber(Obj_Messung.VALZ, DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(7) & vbTab
+										MyText(5) = "A = " & FormatNumber(Obj_Messung.VALA, DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(7) & vbTab
+										MyText(6) = "B = " & FormatNumber(Obj_Messung.VALB, DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(7) & vbTab
+										MyText(7) = "C = " & FormatNumber(Obj_Messung.VALC, DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(7) & vbTab
 
-										MainPage.DISP_DATA.Text = MainPage.DISP_DATA.Text & MyText(1) & MyText(2) & MyText(3) & MyText(4) & MyText(5) & MyText(6) & MyText(7) & Chr(13) + Chr(10) & Chr(13) + Chr(10)
+										MainPage.DISP_DATA.Text = MainPage.DISP_DATA.Text & MyText(1) & MyText(2) & MyText(3) & MyText(4) & MyText(5) & MyText(6) & MyText(7) & vbCrLf & vbCrLf
 										' Single-digit labels get an extra space so they line up
 										' with two-digit labels in the log.
 										If n <= 9 Then
@@ -320,9 +320,9 @@ Partial Module HS_MeasurementProcess
 											MyText(1) = "[EDM_" & Trim(Str(n)) & "] "
 										End If
 
-										MyText(2) = "X = " & FormatNumber(CDbl(Obj_Messung.VALX), DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(9) & Chr(9)
-										MyText(3) = "Y = " & FormatNumber(CDbl(Obj_Messung.VALY), DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(9) & Chr(9)
-										MyText(4) = "Z = " & FormatNumber(CDbl(Obj_Messung.VALZ), DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(9) & Chr(9)
+										MyText(2) = "X = " & FormatNumber(Obj_Messung.VALX, DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(9) & vbTab
+										MyText(3) = "Y = " & FormatNumber(Obj_Messung.VALY, DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(9) & vbTab
+										MyText(4) = "Z = " & FormatNumber(Obj_Messung.VALZ, DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(9) & vbTab
 
 										msgLine = MyText(1) & MyText(2) & MyText(3) & MyText(4)
 										PRINT_MSG(msgLine)
@@ -333,9 +333,9 @@ Partial Module HS_MeasurementProcess
 										End If
 
 										MyText(1) = Space(9)
-										MyText(5) = "A = " & FormatNumber(CDbl(Obj_Messung.VALA), DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(9) & Chr(9)
-										MyText(6) = "B = " & FormatNumber(CDbl(Obj_Messung.VALB), DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(9) & Chr(9)
-										MyText(7) = "C = " & FormatNumber(CDbl(Obj_Messung.VALC), DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(9) & Chr(9)
+										MyText(5) = "A = " & FormatNumber(Obj_Messung.VALA, DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(9) & vbTab
+										MyText(6) = "B = " & FormatNumber(Obj_Messung.VALB, DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(9) & vbTab
+										MyText(7) = "C = " & FormatNumber(Obj_Messung.VALC, DecimalPlaces, TriState.True, TriState.False, TriState.UseDefault).PadLeft(9) & vbTab
 										msgLine = MyText(1) & MyText(5) & MyText(6) & MyText(7)
 
 										PRINT_MSG(msgLine)
@@ -458,7 +458,7 @@ Partial Module HS_MeasurementProcess
 			Dim st As New StackTrace(ex, True)
 			' Frame 0 is where the exception was thrown. The line number reads 0 when no debug
 			' symbols are available.
-			clsTopMostMessageBox.Show("Part Program Quality", ex.Message & Chr(13) + Chr(10) & "Error in RunPartProgramOffsets - Line number: " & st.GetFrame(0).GetFileLineNumber().ToString(), MessageBoxButtons.OK, MessageBoxIcon.Hand)
+			clsTopMostMessageBox.Show("Part Program Quality", ex.Message & vbCrLf & "Error in RunPartProgramOffsets - Line number: " & st.GetFrame(0).GetFileLineNumber().ToString(), MessageBoxButtons.OK, MessageBoxIcon.Hand)
 		End Try
 
 	End Function

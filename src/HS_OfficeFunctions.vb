@@ -192,13 +192,13 @@ Module HS_OfficeFunctions
                                       PALLET_POS)
         End With
 
-        PrintLine(9, " CMM_CMD file:    " & CMM_CMD)
-        PrintLine(9, " SIGMA REQUEST:   " & CMM_RESPONSE.REQUEST)
-        PrintLine(9, " JOB NAME:        " & CMM_RESPONSE.JOB)
-        PrintLine(9, " PROTOCOL OUTPUT: " & CMM_RESPONSE.PROTOCOL)
-        PrintLine(9, " OFFSETS  OUTPUT: " & CMM_RESPONSE.OFFSETS)
-        PrintLine(9, " POS. ON PALLET:  " & CMM_RESPONSE.POSITION)
-        PrintLine(9, " MACHINING UNIT : " & CMM_RESPONSE.UNIT)
+        PrintLine(dbfile, " CMM_CMD file:    " & CMM_CMD)
+        PrintLine(dbfile, " SIGMA REQUEST:   " & CMM_RESPONSE.REQUEST)
+        PrintLine(dbfile, " JOB NAME:        " & CMM_RESPONSE.JOB)
+        PrintLine(dbfile, " PROTOCOL OUTPUT: " & CMM_RESPONSE.PROTOCOL)
+        PrintLine(dbfile, " OFFSETS  OUTPUT: " & CMM_RESPONSE.OFFSETS)
+        PrintLine(dbfile, " POS. ON PALLET:  " & CMM_RESPONSE.POSITION)
+        PrintLine(dbfile, " MACHINING UNIT : " & CMM_RESPONSE.UNIT)
 
 
         '-----------------------
@@ -239,7 +239,7 @@ Module HS_OfficeFunctions
             objReader.Dispose()
             ' File number 9 must already be open. If PrintLine throws here, the catch turns
             ' content that was read correctly into ERROR.
-            PrintLine(9, " CMM_CMD text:  " & strContents)
+            PrintLine(dbfile, " CMM_CMD text:  " & strContents)
         Catch ex As Exception
             ErrInfo = ex.Message
             strContents = "ERROR"
@@ -678,7 +678,7 @@ CHECKTIMEOUT_FAILED:
                         ' only keeps running if a command file is present there again.
                         Continue Do
                     Case "CMM_HOME"
-                        PrintLine(9, CMM_CMD + " read OK")
+                        PrintLine(dbfile, CMM_CMD + " read OK")
                         MainPage.MESS(1).Text = CMM_CMD + " read OK"
                         ' The ack is written before the program file is checked. A missing program
                         ' therefore gets CMM_ACK_OK and then a CMM_PRG_NFD result.
@@ -690,7 +690,7 @@ CHECKTIMEOUT_FAILED:
                         End If
                         'Test on existing file
                         If chk_if_exists(CMM_RESPONSE.JOB) = False Then
-                            PrintLine(9, LANG(2113) & EingabeText(2) & " " & LANG(2118))
+                            PrintLine(dbfile, LANG(2113) & EingabeText(2) & " " & LANG(2118))
                             MainPage.SLMESS(0).Text = "CMM Status : CMM_READY"
                             MainPage.MESS(2).Text = LANG(2113) & EingabeText(2) & " " & LANG(2118)
                             CMM_RESPONSE.STATUS = "CMM_READY"
@@ -705,7 +705,7 @@ CHECKTIMEOUT_FAILED:
                             InitCMM_RESPONSE()
                             Continue Do
                         Else
-                            PrintLine(9, LANG(2113) & EingabeText(2) & " " & LANG(2117))
+                            PrintLine(dbfile, LANG(2113) & EingabeText(2) & " " & LANG(2117))
                             MainPage.SLMESS(0).Text = "CMM Status : CMM_BUSY"
                             MainPage.MESS(2).Text = LANG(2113) & EingabeText(2) & " " & LANG(2117)
                             CMM_RESPONSE.STATUS = "CMM_BUSY"
@@ -718,18 +718,18 @@ CHECKTIMEOUT_FAILED:
                         ' A missing JOB or OFFSETS key is refused with CMM_ACK_ERR before any ack
                         ' OK is written, and nothing is sent to CMM_RES.
                         If CMM_RESPONSE.JOB = "ERROR" Or CMM_RESPONSE.OFFSETS = "ERROR" Then
-                            PrintLine(9, CMM_CMD & " Command Error!")
+                            PrintLine(dbfile, CMM_CMD & " Command Error!")
                             MainPage.MESS(1).Text = "Command error!"
                             WriteAckFile("CMM_ACK_ERR")
                             InitCMM_RESPONSE()
                             Continue Do
                         Else
-                            PrintLine(9, CMM_CMD + " read OK")
+                            PrintLine(dbfile, CMM_CMD + " read OK")
                             MainPage.MESS(1).Text = CMM_CMD + " read OK"
                             WriteAckFile("CMM_ACK_OK")
                             'Test on existing file
                             If chk_if_exists(CMM_RESPONSE.JOB) = False Then
-                                PrintLine(9, LANG(2113) & EingabeText(2) & " " & LANG(2118))
+                                PrintLine(dbfile, LANG(2113) & EingabeText(2) & " " & LANG(2118))
                                 MainPage.SLMESS(0).Text = "CMM Status : CMM_READY"
                                 MainPage.MESS(2).Text = LANG(2113) & EingabeText(2) & " " & LANG(2118)
                                 CMM_RESPONSE.STATUS = "CMM_READY"
@@ -741,7 +741,7 @@ CHECKTIMEOUT_FAILED:
                                 InitCMM_RESPONSE()
                                 Continue Do
                             Else
-                                PrintLine(9, LANG(2113) & EingabeText(2) & " " & LANG(2117))
+                                PrintLine(dbfile, LANG(2113) & EingabeText(2) & " " & LANG(2117))
                                 MainPage.SLMESS(0).Text = "CMM Status : CMM_BUSY"
                                 MainPage.MESS(2).Text = LANG(2113) & EingabeText(2) & " " & LANG(2117)
                                 CMM_RESPONSE.STATUS = "CMM_BUSY"

@@ -278,15 +278,15 @@ Module HS_PCDMIS
     ''' The first debug line carries whatever Msg held before the call.
     ''' </summary>
     Public Sub OPEN_COMMON_FILES()
-        FileClose(9)
+        FileClose(dbfile)
         FileName = ROOT_DIR & "TEMP\DEBUG.DAT"
-        FileOpen(9, FileName, OpenMode.Append, OpenAccess.Write)
-        PrintLine(9, Msg & " opened: " & FileName)
-        FileClose(7)
+        FileOpen(dbfile, FileName, OpenMode.Append, OpenAccess.Write)
+        PrintLine(dbfile, Msg & " opened: " & FileName)
+        FileClose(logsystemfile)
         FileName = ROOT_DIR & "TEMP\SYSTEM.LOG"
         Msg = "License_function"
         ifile = FileStatus(FileName, Msg)
-        FileOpen(7, FileName, OpenMode.Output)
+        FileOpen(logsystemfile, FileName, OpenMode.Output)
     End Sub
     ''' <summary>
     ''' A linear scan from 1 that stops at the first command whose ID equals Text. Results stay in
@@ -351,13 +351,13 @@ Module HS_PCDMIS
         Select Case SP_Index
             Case 0
                 EinzelBefehl = "not two words: " & EingabeZeile
-                PrintLine(9, EinzelBefehl)
+                PrintLine(dbfile, EinzelBefehl)
                 Beep()
             Case Else
                 EingabeZeileBefore = Left(EingabeZeile, SP_Index - 1)
                 EingabeZeileAfter = Right(EingabeZeile, Len(EingabeZeile) - SP_Index)
                 EinzelBefehl = EingabeZeileBefore & "  =  " & EingabeZeileAfter
-                PrintLine(9, " gelesen: " & EinzelBefehl)
+                PrintLine(dbfile, " gelesen: " & EinzelBefehl)
         End Select
 
 Continue_here:
@@ -407,7 +407,7 @@ Continue_here:
         IO.File.Copy(OldFile, NewFile, True)
         IO.File.Delete(OldFile)
         Msg = OldFile & " has been renamed as " & NewFile
-        PrintLine(9, Msg)
+        PrintLine(dbfile, Msg)
     End Function
     Public Function CopyFile(ByVal OldFile As String, ByVal NewFile As String) As Boolean
         IO.File.Copy(OldFile, NewFile, True)
@@ -466,7 +466,7 @@ Continue_here:
         Catch ex As Exception
             Msg = ex.Message & "  " & ex.InnerException?.ToString
             MsgBox(Msg)
-            PrintLine(9, Msg)
+            PrintLine(dbfile, Msg)
         Finally
         End Try
     End Function
@@ -479,12 +479,12 @@ Continue_here:
         Dim MAX_ID As Integer
         Try
 888:        MAX_ID = PCD_CMDS.Count()
-            PrintLine(9, "GET_PRB_CMD_ID - CommandCount " & Str(MAX_ID))
+            PrintLine(dbfile, "GET_PRB_CMD_ID - CommandCount " & Str(MAX_ID))
             CMD_INDEX = 0
             While CMD_INDEX < MAX_ID
                 CMD_INDEX = CMD_INDEX + 1
                 PCD_CMD = PCD_CMDS.Item(CMD_INDEX)
-                PrintLine(9, "GET_PRB_CMD_ID - Object created : PCD_Cmd " & Str(CMD_INDEX))
+                PrintLine(dbfile, "GET_PRB_CMD_ID - Object created : PCD_Cmd " & Str(CMD_INDEX))
                 If PCD_CMD.ID = "PROBE" Then
                     Exit Sub
                 End If
@@ -910,9 +910,9 @@ EXIT_CHECK_MESSAGES_FILE:
         MainPage.ERRORS.Text = MESSAGE
         MainPage.ERRORS.Visible = True
 LOG_MESS:
-        PrintLine(7, MESSAGE)
+        PrintLine(logsystemfile, MESSAGE)
 DBG_MESS:
-        PrintLine(9, MESSAGE)
+        PrintLine(dbfile, MESSAGE)
     End Sub
     Public Sub PRINT_MSG(ByRef MESSAGE As String)
         ' MESSAGE is ByRef, so the caller's string keeps the appended line break.
@@ -927,13 +927,13 @@ DBG_MESS:
 
     Public Sub LOG_MSG(ByRef MESSAGE As String)
 LOG_MESS:
-        PrintLine(7, MESSAGE)
+        PrintLine(logsystemfile, MESSAGE)
 EXIT_MESSAGE_LOG:
     End Sub
     Public Sub DEBUG_MSG(ByRef MESSAGE As String)
 
 DBG_MESS:
-        If LOG_DEBUG Then PrintLine(9, MESSAGE)
+        If LOG_DEBUG Then PrintLine(dbfile, MESSAGE)
 End_DBG_MESSAGes:
     End Sub
 
@@ -1187,7 +1187,6 @@ End_DBG_MESSAGes:
     Public Function CheckForInstEXE(ByVal EXE_Name As String) As Boolean
         Try
             CheckForInstEXE = False
-            Dim Goon As Boolean = True
             Dim PCD_Found As Boolean = False
             Dim PCD_Installed As Boolean
             Dim lst As New ListViewItem
@@ -1243,7 +1242,7 @@ End_DBG_MESSAGes:
                 CUSTOMER.FOLDER = "NONE"
                 CUSTOMER.VERSION = "NONE"
                 Show_PCDMISversion.ShowDialog()
-            ElseIf CheckForInstEXE = Goon Then
+            Else
                 If Show_PCDMISversion.lstPrograms.Items.Count > 0 Or PCD_Found Then
                     If Show_PCDMISversion.lstPrograms.Items.Count = 1 Then ignoreVersion = True
                     Dim i As Integer
@@ -1328,7 +1327,7 @@ End_DBG_MESSAGes:
     Public Sub TimeRecording(ByRef Zeit_neu As Boolean)
         If Zeit_neu Then
             START_TIME = CDate(TimeOfDay.ToString("HH:mm:ss"))
-            PrintLine(9, "Startzeit    : " & START_TIME)
+            PrintLine(dbfile, "Startzeit    : " & START_TIME)
         Else
             END_TIME = CDate(TimeOfDay.ToString("HH:mm:ss"))
             Dim Lx As Integer = DateDiff(DateInterval.Second, START_TIME, END_TIME)
@@ -1336,9 +1335,9 @@ End_DBG_MESSAGes:
             ' reads as the elapsed time: 95 seconds shows as 00:01:35.
             START_TIME = Date.FromOADate(0)
             ALL_TIME = Microsoft.VisualBasic.DateAdd(DateInterval.Second, Lx, START_TIME)
-            PrintLine(9, "End time      : " & END_TIME)
-            PrintLine(9, "Duration        : " & ALL_TIME)
-            PrintLine(9, "")
+            PrintLine(dbfile, "End time      : " & END_TIME)
+            PrintLine(dbfile, "Duration        : " & ALL_TIME)
+            PrintLine(dbfile, "")
         End If
     End Sub
 
@@ -1369,7 +1368,7 @@ End_DBG_MESSAGes:
             Exit Sub
         Catch ex As Exception
             Msg = EDM_Languages.LANG(534) & "----  Fehler in APP_PCDMIS_START ----------   "
-            PrintLine(9, Msg)
+            PrintLine(dbfile, Msg)
             PCDMIS_activ = 2
         End Try
     End Sub
@@ -1548,8 +1547,8 @@ Precision_Set:
     Public Sub WatchProcess()
         Dim PCDProcId As Integer = 0
         Dim ProcArray() As Process
-        Dim IGnr As UInteger = 0 'GR_GDIOBJECTS
-        Dim IUsr As UInteger = 1 'GR_USEROBJECTS
+        Dim GR_GDIOBJECTS As UInteger = 0
+        Dim GR_USEROBJECTS As UInteger = 1
         ' EnterDebugMode enables the debug privilege so that process handles can be opened.
         Process.EnterDebugMode()
 
@@ -1557,11 +1556,11 @@ Precision_Set:
         For Each prc As Process In ProcArray
             Try
                 If prc.ProcessName = SelProc Then
-                    GDIobjCnt = GetGuiResources(CInt(prc.Handle), IGnr)
-                    USRobjCnt = GetGuiResources(CInt(prc.Handle), IUsr)
+                    GDIobjCnt = GetGuiResources(CInt(prc.Handle), GR_GDIOBJECTS)
+                    USRobjCnt = GetGuiResources(CInt(prc.Handle), GR_USEROBJECTS)
                     If MaxUSRobjCnt < USRobjCnt Then MaxUSRobjCnt = USRobjCnt
                     If MaxGDIobjCnt < GDIobjCnt Then MaxGDIobjCnt = GDIobjCnt
-                    PrintLine(7, "PCDLRN : USER Objects: " & MaxUSRobjCnt.ToString & "      GDI Objects: " & MaxGDIobjCnt.ToString)
+                    PrintLine(logsystemfile, "PCDLRN : USER Objects: " & MaxUSRobjCnt.ToString & "      GDI Objects: " & MaxGDIobjCnt.ToString)
                     Exit For
                 End If
                 PCDProcId += 1

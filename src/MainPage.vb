@@ -207,7 +207,7 @@ Partial Friend Class MainPage
 
 			MsgBox(EDM_Languages.LANG(2668), MsgBoxStyle.Exclamation, "DORLALIN")
 
-			FileClose(7)
+			FileClose(logsystemfile)
 			Me.Close()
 			Me.Dispose()
 			End
@@ -319,18 +319,18 @@ Partial Friend Class MainPage
 		Dim SysTime = Format(Today, "_ddMMMyyyy") & "_" & Format(TimeOfDay, "HHmmss")
 
 		' The number is closed first because FileOpen on a number already open raises an error.
-		FileClose(9)
+		FileClose(dbfile)
 
 		HS_PCDMIS.FileName = HS_PCDMIS.ROOT_DIR & "TEMP\DEBUG" & SysTime & ".txt"        ' File Name
-		FileOpen(9, HS_PCDMIS.FileName, OpenMode.Append, OpenAccess.Write, OpenShare.Default, -1)
-		PrintLine(9, " File opened: " & HS_PCDMIS.FileName)
+		FileOpen(dbfile, HS_PCDMIS.FileName, OpenMode.Append, OpenAccess.Write, OpenShare.Default, -1)
+		PrintLine(dbfile, " File opened: " & HS_PCDMIS.FileName)
 
-		FileClose(7)
+		FileClose(logsystemfile)
 
 		HS_PCDMIS.FileName = HS_PCDMIS.ROOT_DIR & "TEMP\SYSTEM.LOG"        ' File Name
 		' Output mode empties SYSTEM.LOG at every start.
-		FileOpen(7, HS_PCDMIS.FileName, OpenMode.Output)
-		PrintLine(9, " File opened: " & HS_PCDMIS.FileName)
+		FileOpen(logsystemfile, HS_PCDMIS.FileName, OpenMode.Output)
+		PrintLine(dbfile, " File opened: " & HS_PCDMIS.FileName)
 
 		Dim file As String = HS_PCDMIS.ROOT_DIR & "Customer\CMM.CFG"
 
@@ -762,18 +762,18 @@ Partial Friend Class MainPage
                                 ' File 7 is SYSTEM.LOG, opened in InitMySession. It is truncated
                                 ' at every start, so restart records cover only the current
                                 ' session.
-                                PrintLine(7, LogDate & " - PCDLRN has been stopped")
+                                PrintLine(logsystemfile, LogDate & " - PCDLRN has been stopped")
                                 Console.WriteLine(LogDate & " PCDLRN has been stopped")
                                 LoadPCDMIS()
                                 LogDate = Format(Today, "ddMMMyyyy") & "_" & Format(TimeOfDay, "HHmmss")
-                                PrintLine(7, LogDate & "PCDLRN has been restarted")
+                                PrintLine(logsystemfile, LogDate & "PCDLRN has been restarted")
                                 Console.WriteLine(LogDate & " PCDLRN has been restarted")
                                 Do While (Process.GetProcessesByName(HS_PCDMIS.SelProc).Length = 0)
                                     HS_PCDMIS.Sleep(100)
                                     Application.DoEvents()
                                 Loop
                                 LogDate = Format(Today, "ddMMMyyyy") & "_" & Format(TimeOfDay, "HHmmss")
-                                PrintLine(7, LogDate & "PCDLRN is fully loaded")
+                                PrintLine(logsystemfile, LogDate & "PCDLRN is fully loaded")
                                 Console.WriteLine(LogDate & " PCDLRN is fully loaded")
                             End If
                         End If
@@ -955,7 +955,7 @@ EXIT_DOC_RESULTS:
 			Reset()
 		End If
 
-		FileClose(7)
+		FileClose(logsystemfile)
 
 		' FormClosing cancels this Close, so the End statement below is what stops the process.
 		Me.Close()

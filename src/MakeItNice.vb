@@ -11,7 +11,6 @@ Module MakeItNice
 
     Public Sub PaintButton_paint(ByVal eventSender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
         Dim MyButton As System.Windows.Forms.Control
-        MyButton = New System.Windows.Forms.Control
         MyButton = CType(eventSender, System.Windows.Forms.Control)
         Dim myPen = New Pen(Color.Black)
         ' Draws only when the active window is one of this application's open forms; otherwise the

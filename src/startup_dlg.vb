@@ -42,7 +42,7 @@ Partial Public Class STARTUP_DLG
             EnableXLS.CheckState = CheckState.Unchecked
         End If
 
-        displayXlsState(CType(EnableXLS.CheckState = CheckState.Checked, Boolean))
+        displayXlsState(EnableXLS.CheckState = CheckState.Checked)
 
 
     End Sub
